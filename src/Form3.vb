@@ -1,0 +1,497 @@
+Public Class Form3
+    Private Sub Form3_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Dim FileName_norleto As String
+        Dim FileName_norleto_bak As String
+        Dim FileName_system As String
+        Dim FileName_system_bak As String
+        Dim RetFileName As String = ""
+        FileName_norleto = "\norleto_setting.ini"
+        FileName_norleto_bak = "\norleto_setting.bak"
+        FileName_system = "\system_setting.ini"
+        FileName_system_bak = "\system_setting.bak"
+        Form2.Close()
+        ToolTip1.SetToolTip(Option1, "Linear PCM high quality recording")
+        ToolTip1.SetToolTip(Option2, "Ultra high quality recording")
+        ToolTip1.SetToolTip(Option3, "high quality recording")
+        ToolTip1.SetToolTip(Option4, "Long time recording")
+        ToolTip1.SetToolTip(Option5, "Very long time recording")
+        ToolTip1.SetToolTip(Option7, "Response to very low sound")
+        ToolTip1.SetToolTip(Option8, "Response to low sound")
+        ToolTip1.SetToolTip(Option9, "Normal setting")
+        ToolTip1.SetToolTip(Option10, "Response to loud sound")
+        ToolTip1.SetToolTip(Option11, "Response to very loud sound")
+        ToolTip1.SetToolTip(Option12, "Microphone high sensitivity")
+        ToolTip1.SetToolTip(Option13, "Microphone normal sensitivity")
+        ToolTip1.SetToolTip(Option14, "Microphone low sensitivity")
+        ToolTip1.SetToolTip(Option15, "Low frequency noise decrease : On")
+        ToolTip1.SetToolTip(Option16, "Low frequency noise decrease : Off")
+        ToolTip1.SetToolTip(Option34, "Turning off sound detection")
+        ToolTip1.SetToolTip(Option35, "Turning on sound detection")
+        ToolTip1.SetToolTip(Option41, "Recording LED : Off")
+        ToolTip1.SetToolTip(Option42, "Recording LED : Blink with 5 seconds interval")
+
+        ' The clock label updates every 100 ms, ten times a second.
+        Timer1.Interval = 100
+        ' Files are tried in this order: norleto_setting.ini, its .bak, system_setting.ini, its
+        ' .bak. Paths starting with "\" resolve against the root of the current drive. vbHidden
+        ' lets Dir find the hidden files.
+        If Dir(FileName_norleto, vbHidden) = "" Then
+            If Dir(FileName_norleto_bak, vbHidden) = "" Then
+                If Dir(FileName_system, vbHidden) = "" Then
+                    If Dir(FileName_system_bak, vbHidden) = "" Then
+                    Else
+                        RetFileName = FileName_system_bak
+                    End If
+                Else
+                    RetFileName = FileName_system
+                End If
+            Else
+                RetFileName = FileName_norleto_bak
+            End If
+        Else
+            RetFileName = FileName_norleto
+        End If
+
+        Dim strFILE As String = RetFileName
+        FileOpen(1, strFILE, OpenMode.Input)
+        Dim string1, string2 As String
+        string1 = LineInput(1)
+        Dim setting1, setting2, setting3, setting4, setting5, setting6, setting7, setting8, setting9, setting10, setting11, setting12, setting13, setting14, setting15, setting16 As String
+        Dim setting17, setting18, setting19, setting20, setting21, setting22, setting23, setting24, setting25, setting26 As String
+        Dim setting27, setting28, setting29, setting30, setting31, setting32, setting33, setting34, setting35, setting36 As String
+        Dim setting37 As String
+
+        ' Mid is 1-based. Characters 3 to 16 say which options the device supports. Characters 18
+        ' to 31 hold the current values. Characters 33 to 47 are shown as the version.
+        string2 = Mid(string1, 33, 15)
+        setting1 = Mid(string1, 3, 1)
+        setting2 = Mid(string1, 4, 1)
+        setting3 = Mid(string1, 5, 1)
+        setting4 = Mid(string1, 6, 1)
+        setting5 = Mid(string1, 7, 1)
+        setting6 = Mid(string1, 8, 1)
+        setting7 = Mid(string1, 9, 1)
+        setting8 = Mid(string1, 10, 1)
+        setting9 = Mid(string1, 11, 1)
+        setting10 = Mid(string1, 12, 1)
+        setting11 = Mid(string1, 13, 1)
+        setting12 = Mid(string1, 14, 1)
+        setting13 = Mid(string1, 15, 1)
+        setting14 = Mid(string1, 16, 1)
+        setting16 = Mid(string1, 18, 1)
+        setting17 = Mid(string1, 19, 1)
+        setting18 = Mid(string1, 20, 1)
+        setting19 = Mid(string1, 21, 1)
+        setting20 = Mid(string1, 22, 1)
+        setting21 = Mid(string1, 23, 1)
+        setting22 = Mid(string1, 24, 1)
+        setting23 = Mid(string1, 25, 1)
+        setting24 = Mid(string1, 26, 1)
+        setting25 = Mid(string1, 27, 1)
+        setting26 = Mid(string1, 28, 1)
+        setting27 = Mid(string1, 29, 1)
+        setting28 = Mid(string1, 30, 1)
+        setting29 = Mid(string1, 31, 1)
+
+        FileClose(1)
+
+        TextBox1.Text = string2
+
+        ' The capability digit for each group: 0 hides the frame, 1 allows every option, and other
+        ' values disable the listed options. A value with no case ends the program after the
+        ' message.
+        Select Case setting1
+            Case 0
+                Frame1.Visible = False
+            Case 1
+            Case 2
+                Option5.Enabled = False
+            Case 3
+                Option4.Enabled = False
+                Option5.Enabled = False
+            Case 4
+                Option3.Enabled = False
+                Option4.Enabled = False
+                Option5.Enabled = False
+            Case 5
+                Option1.Enabled = False
+            Case 6
+                Option1.Enabled = False
+                Option5.Enabled = False
+            Case 7
+                Option1.Enabled = False
+                Option4.Enabled = False
+                Option5.Enabled = False
+            Case 8
+                Option2.Enabled = False
+                Option4.Enabled = False
+                Option5.Enabled = False
+            Case 9
+                Option2.Enabled = False
+            Case Else
+                MsgBox("Norleto_setting.ini File Error")
+                End
+        End Select
+
+        Select Case setting8
+            Case 0
+                Frame8.Visible = False
+            Case 1
+            Case Else
+                MsgBox("Norleto_setting.ini File Error")
+                End
+        End Select
+
+        Select Case setting2
+            Case 0
+                Frame2.Visible = False
+            Case 1
+            Case Else
+                MsgBox("Norleto_setting.ini File Error")
+                End
+        End Select
+
+        Select Case setting3
+            Case 0
+                Frame3.Visible = False
+            Case 1
+            Case 2
+                Option14.Enabled = False
+            Case 3
+                Option13.Enabled = False
+            Case Else
+                MsgBox("Norleto_setting.ini File Error")
+                End
+        End Select
+
+        Select Case setting4
+            Case 0
+                Frame4.Visible = False
+            Case 1
+            Case Else
+                MsgBox("Norleto_setting.ini File Error")
+                End
+        End Select
+
+        ' With no REC LED, Frame1 is widened over Frame11's place. Its right edge moves from 16 +
+        ' 175 = 191 to 16 + 280 = 296, the same as Frame11's 197 + 99 = 296. Frame11 is disabled,
+        ' not hidden.
+        Select Case setting13
+            Case 0
+                Option41.Enabled = False
+                Option42.Enabled = False
+                Frame11.Enabled = False
+                Frame1.Width = 280
+            Case 1
+            Case Else
+                MsgBox("Norleto_setting.ini File Error")
+                End
+        End Select
+
+        ' From here on the current value of each group is read from characters 18 onward, and the
+        ' matching option is checked.
+        Select Case setting16
+            Case 0
+                Option1.Checked = True
+            Case 1
+                Option2.Checked = True
+            Case 2
+                Option3.Checked = True
+            Case 3
+                Option4.Checked = True
+            Case 4
+                Option5.Checked = True
+            Case Else
+                MsgBox("Norleto_setting.ini File Error")
+                End
+        End Select
+
+        Select Case setting23
+            Case 0
+                Option34.Checked = True
+            Case 1
+                Option35.Checked = True
+            Case Else
+                MsgBox("Norleto_setting.ini File Error")
+                End
+        End Select
+
+        Select Case setting17
+            Case 0
+                Option7.Checked = True
+            Case 1
+                Option8.Checked = True
+            Case 2
+                Option9.Checked = True
+            Case 3
+                Option10.Checked = True
+            Case 4
+                Option11.Checked = True
+            Case Else
+                MsgBox("Norleto_setting.ini File Error")
+                End
+        End Select
+
+        Select Case setting18
+            Case 0
+                Option12.Checked = True
+            Case 1
+                Option13.Checked = True
+            Case 2
+                Option14.Checked = True
+            Case Else
+                MsgBox("Norleto_setting.ini File Error")
+                End
+        End Select
+        Select Case setting19
+            Case 0
+                Option15.Checked = True
+            Case 1
+                Option16.Checked = True
+            Case Else
+                MsgBox("Norleto_setting.ini File Error")
+                End
+        End Select
+
+        Select Case setting28
+            Case 0
+                Option41.Checked = True
+            Case 1
+                Option42.Checked = True
+            Case Else
+                MsgBox("Norleto_setting.ini File Error")
+                End
+        End Select
+
+
+
+    End Sub
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        ' The lookup repeats Load's lookup, so the file rewritten below is the same one that was
+        ' read when the form opened.
+        Dim FileName_norleto As String
+        Dim FileName_norleto_bak As String
+        Dim FileName_system As String
+        Dim FileName_system_bak As String
+        Dim RetFileName As String = ""
+        FileName_norleto = "\norleto_setting.ini"
+        FileName_norleto_bak = "\norleto_setting.bak"
+        FileName_system = "\system_setting.ini"
+        FileName_system_bak = "\system_setting.bak"
+        If Dir(FileName_norleto, vbHidden) = "" Then
+            If Dir(FileName_norleto_bak, vbHidden) = "" Then
+                If Dir(FileName_system, vbHidden) = "" Then
+                    If Dir(FileName_system_bak, vbHidden) = "" Then
+                    Else
+                        RetFileName = FileName_system_bak
+                    End If
+                Else
+                    RetFileName = FileName_system
+                End If
+            Else
+                RetFileName = FileName_norleto_bak
+            End If
+        Else
+            RetFileName = FileName_norleto
+        End If
+
+        Dim strFILE As String = RetFileName
+        FileOpen(1, strFILE, OpenMode.Input)
+        Dim string1, string2, string3 As String
+        string1 = LineInput(1)
+        ' The text around the options is kept unchanged. Characters 1 to 17 and 32 to 47 surround
+        ' the 14 option characters, so the rewritten line is 17 + 14 + 16 = 47 characters.
+        string2 = Mid(string1, 1, 17)
+        string3 = Mid(string1, 32, 16)
+        FileClose(1)
+
+        Dim setting1, setting2, setting3, setting4, setting5, setting6, setting7, setting8, setting9, setting10, setting11, setting12, setting13, setting14, setting15, setting16 As String
+        Dim bytHandle As Integer
+        Dim strFileName As String
+        Dim i As Integer
+
+        ' A hidden frame writes "0". A visible frame with no option checked writes "9".
+        If Frame1.Visible = True Then
+            If Option1.Checked = True Then
+                setting1 = "0"
+            ElseIf Option2.Checked = True Then
+                setting1 = "1"
+            ElseIf Option3.Checked = True Then
+                setting1 = "2"
+            ElseIf Option4.Checked = True Then
+                setting1 = "3"
+            ElseIf Option5.Checked = True Then
+                setting1 = "4"
+            Else
+                setting1 = "9"
+            End If
+        Else
+            setting1 = "0"
+        End If
+
+        If Frame8.Visible = True Then
+            If Option34.Checked = True Then
+                setting8 = "0"
+            ElseIf Option35.Checked = True Then
+                setting8 = "1"
+            Else
+                setting8 = "9"
+            End If
+        Else
+            setting8 = "0"
+        End If
+
+        If Frame2.Visible = True Then
+            If Option7.Checked = True Then
+                setting2 = "0"
+            ElseIf Option8.Checked = True Then
+                setting2 = "1"
+            ElseIf Option9.Checked = True Then
+                setting2 = "2"
+            ElseIf Option10.Checked = True Then
+                setting2 = "3"
+            ElseIf Option11.Checked = True Then
+                setting2 = "4"
+            Else
+                setting2 = "9"
+            End If
+        Else
+            setting2 = "0"
+        End If
+
+        If Frame3.Visible = True Then
+            If Option12.Checked = True Then
+                setting3 = "0"
+            ElseIf Option13.Checked = True Then
+                setting3 = "1"
+            ElseIf Option14.Checked = True Then
+                setting3 = "2"
+            Else
+                setting3 = "9"
+            End If
+        Else
+            setting3 = "0"
+        End If
+
+        If Frame4.Visible = True Then
+            If Option15.Checked = True Then
+                setting4 = "0"
+            ElseIf Option16.Checked = True Then
+                setting4 = "1"
+            Else
+                setting4 = "9"
+            End If
+        Else
+            setting4 = "0"
+        End If
+
+        ' Load only disables Frame11, so this value still comes from the option set from character
+        ' 30.
+        If Frame11.Visible = True Then
+            If Option41.Checked = True Then
+                setting16 = "0"
+            ElseIf Option42.Checked = True Then
+                setting16 = "1"
+            Else
+                setting16 = "9"
+            End If
+        Else
+            setting16 = "0"
+        End If
+
+        ' Positions the form does not edit are written as "0". Their previous values in the
+        ' settings line are not kept.
+        setting5 = "0"
+        setting6 = "0"
+        setting7 = "0"
+        setting9 = "0"
+        setting10 = "0"
+        setting11 = "0"
+        setting12 = "0"
+        setting13 = "0"
+
+        ' The 14 characters go to positions 18 to 31 of the settings line, where Load reads the
+        ' current values back: mode at 18, VOS level 19, MIC 20, Low Cut 21, VOS On/Off 25, REC
+        ' LED 30. Changing this order breaks the round trip.
+        setting14 = setting1 & setting2 & setting3 & setting4 & setting5 & setting6 & setting7 & setting8 & setting9 & setting10 & setting11 & setting12 & setting16 & setting13
+
+        strFileName = "\date_time.cfg"
+        ' Print writes to bytHandle, but FileOpen and FileClose use number 1. The two match only
+        ' because file 1 is closed at this point, so FreeFile returns 1. Opening another file
+        ' number first would break every Print below.
+        bytHandle = FreeFile()
+        FileOpen(1, strFileName, OpenMode.Output)
+        ' Example shape: four-digit year, then month, day, hour, minute and second, each two
+        ' digits and separated by spaces (19 characters), then "E", then the 14 option digits, 34
+        ' characters in all. The time is taken when the button is clicked, not from Label1.
+        Print(bytHandle, Format(Now(), "yyyy MM dd HH mm ss") & "E" & setting14)
+        FileClose(1)
+
+        Select Case RetFileName
+            Case (FileName_norleto)
+                If Dir(FileName_norleto_bak, vbHidden) = "" Then
+                    FileOpen(1, FileName_norleto_bak, OpenMode.Output)
+                    Print(bytHandle, string2 & setting14 & string3)
+                    FileClose(1)
+                    SetAttr(FileName_norleto_bak, vbHidden)
+                Else
+                    ' The hidden attribute is cleared before the file is reopened for output,
+                    ' because Windows refuses to overwrite a hidden file. Hidden is set again
+                    ' afterwards.
+                    SetAttr(FileName_norleto_bak, vbNormal)
+                    FileOpen(1, FileName_norleto_bak, OpenMode.Output)
+                    Print(bytHandle, string2 & setting14 & string3)
+                    FileClose(1)
+                    SetAttr(FileName_norleto_bak, vbHidden)
+                End If
+                ' The .ini is deleted after the .bak is written. On the next run the lookup order
+                ' therefore finds the .bak.
+                If Dir(FileName_norleto, vbHidden) = "" Then
+                Else
+                    SetAttr(FileName_norleto, vbNormal)
+                    Kill(FileName_norleto)
+
+                End If
+            ' When a .bak was the source, only that file is rewritten in place.
+            Case (FileName_norleto_bak)
+                SetAttr(FileName_norleto_bak, vbNormal)
+                FileOpen(1, FileName_norleto_bak, OpenMode.Output)
+                Print(bytHandle, string2 & setting14 & string3)
+                FileClose(1)
+                SetAttr(FileName_norleto_bak, vbHidden)
+            Case (FileName_system)
+                If Dir(FileName_system_bak, vbHidden) = "" Then
+                    FileOpen(1, FileName_system_bak, OpenMode.Output)
+                    Print(bytHandle, string2 & setting14 & string3)
+                    FileClose(1)
+                    SetAttr(FileName_system_bak, vbHidden)
+                Else
+                    SetAttr(FileName_system_bak, vbNormal)
+                    FileOpen(1, FileName_system_bak, OpenMode.Output)
+                    Print(bytHandle, string2 & setting14 & string3)
+                    FileClose(1)
+                    SetAttr(FileName_system_bak, vbHidden)
+                End If
+                If Dir(FileName_system, vbHidden) = "" Then
+                Else
+                    SetAttr(FileName_system, vbNormal)
+                    Kill(FileName_system)
+
+                End If
+            Case (FileName_system_bak)
+                SetAttr(FileName_system_bak, vbNormal)
+                FileOpen(1, FileName_system_bak, OpenMode.Output)
+                Print(bytHandle, string2 & setting14 & string3)
+                FileClose(1)
+                SetAttr(FileName_system_bak, vbHidden)
+            Case Else
+                End
+        End Select
+
+        End
+
+    End Sub
+    Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
+        Label1.Text = Format(Now(), ("yyyy/MM/dd HH:mm:ss"))
+    End Sub
+End Class
