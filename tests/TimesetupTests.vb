@@ -22,6 +22,7 @@ Module TimesetupTests
 
         Test("no settings file: Form1 writes the clock line", AddressOf NoSettingsFile)
         Test("a code with no form: Form1 stays", AddressOf CodeWithNoForm)
+        Test("a read-only \VOICE folder is made normal", AddressOf VoiceFolderMadeNormal)
         Test("Form15 for codes 6 and a0: round trip through the .bak", AddressOf Form15RoundTrip)
         Test("Form16 for code 70: round trip through system_setting.bak", AddressOf Form16RoundTrip)
         Test("a value out of range: file error, nothing written", AddressOf ValueOutOfRange)
@@ -148,6 +149,21 @@ Module TimesetupTests
         Expect("norleto_setting.bak", Nothing, Read("norleto_setting.bak"))
     End Sub
 
+    Sub VoiceFolderMadeNormal()
+        Clear()
+        Dim voice As New DirectoryInfo(Root & "VOICE")
+        voice.Create()
+        voice.Attributes = FileAttributes.Directory Or FileAttributes.ReadOnly
+        Try
+            ExpectClockOnly()
+            voice.Refresh()
+            Expect("VOICE attributes", FileAttributes.Directory, voice.Attributes)
+        Finally
+            voice.Attributes = FileAttributes.Directory
+            voice.Delete()
+        End Try
+    End Sub
+
     Sub Form15RoundTrip()
         For Each code As String In {"60", "a0"}
             Lay("norleto_setting.ini", code & "11111111111110_12101120012110_NR-600 V2.00   ")
@@ -189,6 +205,8 @@ Module TimesetupTests
 
     Sub Form3Code0()
         Lay("norleto_setting.ini", "0011110001000010_21100001000010_NR-000 V1.00   ")
+        ' A .bak left from before is read after the .ini, and overwritten.
+        File.WriteAllText(Root & "norleto_setting.bak", "0011110001000010_00000000000000_NR-000 V0.90   ")
         Dim seen As String = RunChild("Option14")
         ExpectShown(seen, "OPEN Form3", "Option3 checked", "Option8 checked", "Option13 checked", "Option15 checked",
                     "Option35 checked", "Option42 checked", "TextBox1=NR-000 V1.00   ")
