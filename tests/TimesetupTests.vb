@@ -25,15 +25,15 @@ Module TimesetupTests
         Test("a read-only \VOICE folder is made normal", AddressOf VoiceFolderMadeNormal)
         Test("Form15 for codes 6 and a0: round trip through the .bak", AddressOf Form15RoundTrip)
         Test("Form16 for code 70: round trip through system_setting.bak", AddressOf Form16RoundTrip)
-        Test("a value out of range: file error, nothing written", AddressOf ValueOutOfRange)
+        Test("a value out of range in Form15 and Form4: file error, nothing written", AddressOf ValueOutOfRange)
         Test("code 0: Form2 opens Form3", AddressOf Form3Code0)
         Test("code 1: Form2 opens Form4, hidden and disabled options", AddressOf Form4Code1)
-        Test("code 1 with a value out of range: file error", AddressOf Form4ValueOutOfRange)
         Test("codes 2 to 5 open Form10 to Form13", AddressOf Codes2To5)
         Test("code 72: Form17 shows and writes the line", AddressOf Form17Code72)
         Test("Form17: schedule On moves PCM and VOS On", AddressOf Form17ScheduleRule)
         Test("code 71: REC indicator and 12h/24h hidden", AddressOf Form17Code71)
 
+        Clear()
         Console.WriteLine("{0} passed, {1} failed", passed, failed)
         Return If(failed = 0, 0, 1)
     End Function
@@ -89,7 +89,7 @@ Module TimesetupTests
         info.EnvironmentVariables("MONO_IOMAP") = "all"
         Using child As Process = Process.Start(info)
             Dim output = child.StandardOutput.ReadToEndAsync()
-            Dim errors = child.StandardError.ReadToEndAsync()
+            Dim drained = child.StandardError.ReadToEndAsync()
             If Not child.WaitForExit(60000) Then
                 child.Kill()
                 problems.Add("the program did not end")
@@ -111,11 +111,6 @@ Module TimesetupTests
         If Not Date.TryParseExact(Left(cfg, 19), "yyyy MM dd HH mm ss", CultureInfo.InvariantCulture, DateTimeStyles.None, stamp) Then Return "(no clock): " & cfg
         Return Mid(cfg, 20)
     End Function
-
-    Sub ExpectNothingWritten()
-        Expect("date_time.cfg", Nothing, Read("date_time.cfg"))
-        Expect("norleto_setting.bak", Nothing, Read("norleto_setting.bak"))
-    End Sub
 
     ' ---- the jobs ----
 
@@ -197,10 +192,13 @@ Module TimesetupTests
     End Sub
 
     Sub ValueOutOfRange()
-        Lay("norleto_setting.ini", "6011111111111110_72101120012110_NR-600 V2.00   ")
-        Dim seen As String = RunChild()
-        ExpectShown(seen, "MSGBOX Norleto_setting.ini File Error")
-        ExpectNothingWritten()
+        ' Mode 7 in a Form15 line; VOS 8 in a Form4 line.
+        For Each line As String In {"6011111111111110_72101120012110_NR-600 V2.00   ", "1011111111100010_22110008100010_NR-100 V1.00   "}
+            Lay("norleto_setting.ini", line)
+            ExpectShown(RunChild(), "MSGBOX Norleto_setting.ini File Error")
+            Expect("date_time.cfg", Nothing, Read("date_time.cfg"))
+            Expect("norleto_setting.bak", Nothing, Read("norleto_setting.bak"))
+        Next
     End Sub
 
     Sub Form3Code0()
@@ -226,13 +224,6 @@ Module TimesetupTests
         Expect("cfg", "E22110040100010", CfgSettings())
         Expect("bak", "1011110211100010_22110040100010_NR-100 V1.00   ", Read("norleto_setting.bak"))
         Expect("ini", Nothing, Read("norleto_setting.ini"))
-    End Sub
-
-    Sub Form4ValueOutOfRange()
-        Lay("norleto_setting.ini", "1011111111100010_22110008100010_NR-100 V1.00   ")
-        Dim seen As String = RunChild()
-        ExpectShown(seen, "MSGBOX Norleto_setting.ini File Error")
-        ExpectNothingWritten()
     End Sub
 
     Sub Codes2To5()
