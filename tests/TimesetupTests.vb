@@ -107,9 +107,15 @@ Module TimesetupTests
     Function CfgSettings() As String
         Dim cfg As String = Read("date_time.cfg")
         If cfg Is Nothing Then Return "(no date_time.cfg)"
-        Dim stamp As Date
-        If Not Date.TryParseExact(Left(cfg, 19), "yyyy MM dd HH mm ss", CultureInfo.InvariantCulture, DateTimeStyles.None, stamp) Then Return "(no clock): " & cfg
+        If Not Clock(Left(cfg, 19)).HasValue Then Return "(no clock): " & cfg
         Return Mid(cfg, 20)
+    End Function
+
+    ''' <summary>The time in a "yyyy MM dd HH mm ss" clock line, or Nothing if it is not one.</summary>
+    Function Clock(ByVal text As String) As Date?
+        Dim stamp As Date
+        If Date.TryParseExact(text, "yyyy MM dd HH mm ss", CultureInfo.InvariantCulture, DateTimeStyles.None, stamp) Then Return stamp
+        Return Nothing
     End Function
 
     ' ---- the jobs ----
@@ -121,9 +127,9 @@ Module TimesetupTests
         Dim after As Date = Now
         ExpectShown(seen, "OPEN Form1")
         Dim cfg As String = Read("date_time.cfg")
-        Dim stamp As Date
+        Dim stamp As Date? = Clock(cfg)
         Expect("cfg length", 19, If(cfg, "").Length)
-        If Date.TryParseExact(cfg, "yyyy MM dd HH mm ss", CultureInfo.InvariantCulture, DateTimeStyles.None, stamp) Then
+        If stamp.HasValue Then
             If stamp < before OrElse stamp > after Then problems.Add("clock off: " & cfg)
         Else
             problems.Add("not a clock line: " & cfg)
