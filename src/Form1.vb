@@ -52,13 +52,13 @@ Public Class Form1
         '''' Last Label reading (3 m 4 A 0 0)
         FileOpen(1, readFilaName, OpenMode.Input)          ' 변경 파일 오픈
         Dim m_lable As String
-        Dim aline As String
+        Dim aline As String = ""
         Dim m_option As String
         '''' Read First_Level from norleto_setting.ini(system_setting.ini)
-        aline = LineInput(1)
+        If Not EOF(1) Then aline = LineInput(1)
         ' Only the first line is used. For example, a line starting "70" gives m_lable "7" and
         ' m_option "70", which opens Form16. A one-character line puts the same string in both
-        ' variables, and an empty line gives "" to both.
+        ' variables, and an empty line or an empty file gives "" to both.
         m_lable = Mid(aline, 1, 1)
         m_option = Mid(aline, 1, 2)
         ' The file is closed after its first line, before any form opens; the rest of the file is

@@ -862,9 +862,8 @@ Public Class Form17
         '------------------------------------------------------------------
         Dim str43 As String
         Dim str45, strhour, strmin As String
-        str43 = "0"
-        ' If no hour is selected, str43 stays the single character "0" and the time field becomes
-        ' one character shorter.
+        str43 = "00"
+        ' If no hour is selected, str43 stays "00" and the time field keeps its length.
         For i As Integer = 0 To 24 - 1
             If i < 10 Then
                 strhour = "0" & CStr(i)

@@ -251,6 +251,12 @@ Module TimesetupTests
                     "Option21 checked", "TextBox1=NR72V1.0")
         Expect("cfg", "E121000000000074 T0730000000", CfgSettings())
         Expect("bak", line, Read("norleto_setting.bak"))
+
+        ' A line that ends before the start time: no hour is listed, and "00" is written.
+        Lay("norleto_setting.ini", Left(line, 40))
+        RunChild()
+        Expect("no time cfg", "E121000000000074 T0000000000", CfgSettings())
+        Expect("no time bak", Left(line, 40) & "0000000000", Read("norleto_setting.bak"))
     End Sub
 
     Sub Form17ScheduleRule()
