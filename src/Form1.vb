@@ -6,22 +6,22 @@ Public Class Form1
     Private Sub Form1_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         ' The leading "\" makes every path here relative to the root of the current drive, not to
         ' the program's folder.
-        Dim VoiceIR As String = "\VOICE"
+        Dim VoiceDir As String = "\VOICE"
         Dim norletoCfgName1 As String = "\norleto_setting.ini"
         Dim norletoCfgName2 As String = "\norleto_setting.bak"
         Dim systemCfgName1 As String = "\system_setting.ini"
         Dim systemCfgName2 As String = "\system_setting.bak"
 
         '   Read Timer Clock Mode1  : Last Option (norleto_setting.ini)
-        If Dir(VoiceIR, vbReadOnly + vbHidden + vbSystem + vbDirectory) = "" Then
+        If Dir(VoiceDir, vbReadOnly + vbHidden + vbSystem + vbDirectory) = "" Then
         Else
             ' vbNormal clears the read-only, hidden and system flags on \VOICE. Dir gets those
             ' flags plus vbDirectory so the folder is found even when it is hidden or marked
             ' system.
-            SetAttr(VoiceIR, vbNormal)
+            SetAttr(VoiceDir, vbNormal)
         End If
 
-        Dim readFilaName As String = ""
+        Dim readFileName As String = ""
         ' Lookup order is the norleto .ini, its .bak, then the system .ini and its .bak. The first
         ' one that exists is read and the others are ignored. Passing vbHidden lets hidden files
         ' count as existing.
@@ -31,35 +31,35 @@ Public Class Form1
                     If Dir(systemCfgName2, vbHidden) = "" Then
                         '''' nothing exist -> timer interval set very small...
                     Else
-                        readFilaName = systemCfgName2
+                        readFileName = systemCfgName2
                     End If
                 Else
-                    readFilaName = systemCfgName1
+                    readFileName = systemCfgName1
                 End If
             Else
-                readFilaName = norletoCfgName2
+                readFileName = norletoCfgName2
             End If
         Else
-            readFilaName = norletoCfgName1
+            readFileName = norletoCfgName1
         End If
 
         ' With no settings file, no setup form opens and Form1 stays up, with the clock refreshing
         ' every 100 ms.
-        If readFilaName = "" Then
+        If readFileName = "" Then
             Timer1.Interval = 100
             Exit Sub
         End If
         '''' Last Label reading (3 m 4 A 0 0)
-        FileOpen(1, readFilaName, OpenMode.Input)          ' 변경 파일 오픈
-        Dim m_lable As String
+        FileOpen(1, readFileName, OpenMode.Input)          ' 변경 파일 오픈
+        Dim m_label As String
         Dim aline As String = ""
         Dim m_option As String
         '''' Read First_Level from norleto_setting.ini(system_setting.ini)
         If Not EOF(1) Then aline = LineInput(1)
-        ' Only the first line is used. For example, a line starting "70" gives m_lable "7" and
+        ' Only the first line is used. For example, a line starting "70" gives m_label "7" and
         ' m_option "70", which opens Form16. A one-character line puts the same string in both
         ' variables, and an empty line or an empty file gives "" to both.
-        m_lable = Mid(aline, 1, 1)
+        m_label = Mid(aline, 1, 1)
         m_option = Mid(aline, 1, 2)
         ' The file is closed after its first line, before any form opens; the rest of the file is
         ' never read.
@@ -68,7 +68,7 @@ Public Class Form1
         ' Codes 0 to 6 choose a form from the first character alone. Codes 7 to 9 and the letters
         ' also need the second character, and a second character not listed here opens no form, so
         ' Form1 stays up with its clock.
-        Select Case m_lable
+        Select Case m_label
             Case 0
                 ' Form1 is hidden, not closed, so it stays loaded behind the chosen form. Form2
                 ' and the others are used through their default instances.

@@ -33,10 +33,10 @@ Public Class Form2
         End If
 
         FileOpen(1, RetFileName, OpenMode.Input)
-        Dim string1 As String = LineInput(1)
+        Dim firstLine As String = LineInput(1)
         FileClose(1)
 
-        Select Case Mid(string1, 1, 1)
+        Select Case Mid(firstLine, 1, 1)
             Case "0"
                 Form3.Show()
             Case "1"

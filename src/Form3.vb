@@ -52,50 +52,48 @@ Public Class Form3
             RetFileName = FileName_norleto
         End If
 
-        Dim strFILE As String = RetFileName
-        FileOpen(1, strFILE, OpenMode.Input)
-        Dim string1, string2 As String
-        string1 = LineInput(1)
-        Dim setting1, setting2, setting3, setting4, setting5, setting6, setting7, setting8, setting9, setting10, setting11, setting12, setting13, setting14, setting15, setting16 As String
+        FileOpen(1, RetFileName, OpenMode.Input)
+        Dim strLine, strVersion As String
+        strLine = LineInput(1)
+        Dim setting1, setting2, setting3, setting4, setting5, setting6, setting7, setting8, setting9, setting10, setting11, setting12, setting13, setting14, setting16 As String
         Dim setting17, setting18, setting19, setting20, setting21, setting22, setting23, setting24, setting25, setting26 As String
-        Dim setting27, setting28, setting29, setting30, setting31, setting32, setting33, setting34, setting35, setting36 As String
-        Dim setting37 As String
+        Dim setting27, setting28, setting29 As String
 
         ' Mid is 1-based. Characters 3 to 16 say which options the device supports. Characters 18
         ' to 31 hold the current values. Characters 33 to 47 are shown as the version.
-        string2 = Mid(string1, 33, 15)
-        setting1 = Mid(string1, 3, 1)
-        setting2 = Mid(string1, 4, 1)
-        setting3 = Mid(string1, 5, 1)
-        setting4 = Mid(string1, 6, 1)
-        setting5 = Mid(string1, 7, 1)
-        setting6 = Mid(string1, 8, 1)
-        setting7 = Mid(string1, 9, 1)
-        setting8 = Mid(string1, 10, 1)
-        setting9 = Mid(string1, 11, 1)
-        setting10 = Mid(string1, 12, 1)
-        setting11 = Mid(string1, 13, 1)
-        setting12 = Mid(string1, 14, 1)
-        setting13 = Mid(string1, 15, 1)
-        setting14 = Mid(string1, 16, 1)
-        setting16 = Mid(string1, 18, 1)
-        setting17 = Mid(string1, 19, 1)
-        setting18 = Mid(string1, 20, 1)
-        setting19 = Mid(string1, 21, 1)
-        setting20 = Mid(string1, 22, 1)
-        setting21 = Mid(string1, 23, 1)
-        setting22 = Mid(string1, 24, 1)
-        setting23 = Mid(string1, 25, 1)
-        setting24 = Mid(string1, 26, 1)
-        setting25 = Mid(string1, 27, 1)
-        setting26 = Mid(string1, 28, 1)
-        setting27 = Mid(string1, 29, 1)
-        setting28 = Mid(string1, 30, 1)
-        setting29 = Mid(string1, 31, 1)
+        strVersion = Mid(strLine, 33, 15)
+        setting1 = Mid(strLine, 3, 1)
+        setting2 = Mid(strLine, 4, 1)
+        setting3 = Mid(strLine, 5, 1)
+        setting4 = Mid(strLine, 6, 1)
+        setting5 = Mid(strLine, 7, 1)
+        setting6 = Mid(strLine, 8, 1)
+        setting7 = Mid(strLine, 9, 1)
+        setting8 = Mid(strLine, 10, 1)
+        setting9 = Mid(strLine, 11, 1)
+        setting10 = Mid(strLine, 12, 1)
+        setting11 = Mid(strLine, 13, 1)
+        setting12 = Mid(strLine, 14, 1)
+        setting13 = Mid(strLine, 15, 1)
+        setting14 = Mid(strLine, 16, 1)
+        setting16 = Mid(strLine, 18, 1)
+        setting17 = Mid(strLine, 19, 1)
+        setting18 = Mid(strLine, 20, 1)
+        setting19 = Mid(strLine, 21, 1)
+        setting20 = Mid(strLine, 22, 1)
+        setting21 = Mid(strLine, 23, 1)
+        setting22 = Mid(strLine, 24, 1)
+        setting23 = Mid(strLine, 25, 1)
+        setting24 = Mid(strLine, 26, 1)
+        setting25 = Mid(strLine, 27, 1)
+        setting26 = Mid(strLine, 28, 1)
+        setting27 = Mid(strLine, 29, 1)
+        setting28 = Mid(strLine, 30, 1)
+        setting29 = Mid(strLine, 31, 1)
 
         FileClose(1)
 
-        TextBox1.Text = string2
+        TextBox1.Text = strVersion
 
         ' The capability digit for each group: 0 hides the frame, 1 allows every option, and other
         ' values disable the listed options. A value with no case ends the program after the
@@ -295,20 +293,18 @@ Public Class Form3
             RetFileName = FileName_norleto
         End If
 
-        Dim strFILE As String = RetFileName
-        FileOpen(1, strFILE, OpenMode.Input)
-        Dim string1, string2, string3 As String
-        string1 = LineInput(1)
+        FileOpen(1, RetFileName, OpenMode.Input)
+        Dim strLine, strHead, strTail As String
+        strLine = LineInput(1)
         ' The text around the options is kept unchanged. Characters 1 to 17 and 32 to 47 surround
         ' the 14 option characters, so the rewritten line is 17 + 14 + 16 = 47 characters.
-        string2 = Mid(string1, 1, 17)
-        string3 = Mid(string1, 32, 16)
+        strHead = Mid(strLine, 1, 17)
+        strTail = Mid(strLine, 32, 16)
         FileClose(1)
 
-        Dim setting1, setting2, setting3, setting4, setting5, setting6, setting7, setting8, setting9, setting10, setting11, setting12, setting13, setting14, setting15, setting16 As String
+        Dim setting1, setting2, setting3, setting4, setting5, setting6, setting7, setting8, setting9, setting10, setting11, setting12, setting13, settings, setting16 As String
         Dim bytHandle As Integer
         Dim strFileName As String
-        Dim i As Integer
 
         ' A hidden frame writes "0". A visible frame with no option checked writes "9".
         If Frame1.Visible = True Then
@@ -413,7 +409,7 @@ Public Class Form3
         ' The 14 characters go to positions 18 to 31 of the settings line, where Load reads the
         ' current values back: mode at 18, VOS level 19, MIC 20, Low Cut 21, VOS On/Off 25, REC
         ' LED 30. Changing this order breaks the round trip.
-        setting14 = setting1 & setting2 & setting3 & setting4 & setting5 & setting6 & setting7 & setting8 & setting9 & setting10 & setting11 & setting12 & setting16 & setting13
+        settings = setting1 & setting2 & setting3 & setting4 & setting5 & setting6 & setting7 & setting8 & setting9 & setting10 & setting11 & setting12 & setting16 & setting13
 
         strFileName = "\date_time.cfg"
         ' Print writes to bytHandle, but FileOpen and FileClose use number 1. The two match only
@@ -424,14 +420,14 @@ Public Class Form3
         ' Example shape: four-digit year, then month, day, hour, minute and second, each two
         ' digits and separated by spaces (19 characters), then "E", then the 14 option digits, 34
         ' characters in all. The time is taken when the button is clicked, not from Label1.
-        Print(bytHandle, Format(Now(), "yyyy MM dd HH mm ss") & "E" & setting14)
+        Print(bytHandle, Format(Now(), "yyyy MM dd HH mm ss") & "E" & settings)
         FileClose(1)
 
         Select Case RetFileName
             Case (FileName_norleto)
                 If Dir(FileName_norleto_bak, vbHidden) = "" Then
                     FileOpen(1, FileName_norleto_bak, OpenMode.Output)
-                    Print(bytHandle, string2 & setting14 & string3)
+                    Print(bytHandle, strHead & settings & strTail)
                     FileClose(1)
                     SetAttr(FileName_norleto_bak, vbHidden)
                 Else
@@ -440,7 +436,7 @@ Public Class Form3
                     ' afterwards.
                     SetAttr(FileName_norleto_bak, vbNormal)
                     FileOpen(1, FileName_norleto_bak, OpenMode.Output)
-                    Print(bytHandle, string2 & setting14 & string3)
+                    Print(bytHandle, strHead & settings & strTail)
                     FileClose(1)
                     SetAttr(FileName_norleto_bak, vbHidden)
                 End If
@@ -456,19 +452,19 @@ Public Class Form3
             Case (FileName_norleto_bak)
                 SetAttr(FileName_norleto_bak, vbNormal)
                 FileOpen(1, FileName_norleto_bak, OpenMode.Output)
-                Print(bytHandle, string2 & setting14 & string3)
+                Print(bytHandle, strHead & settings & strTail)
                 FileClose(1)
                 SetAttr(FileName_norleto_bak, vbHidden)
             Case (FileName_system)
                 If Dir(FileName_system_bak, vbHidden) = "" Then
                     FileOpen(1, FileName_system_bak, OpenMode.Output)
-                    Print(bytHandle, string2 & setting14 & string3)
+                    Print(bytHandle, strHead & settings & strTail)
                     FileClose(1)
                     SetAttr(FileName_system_bak, vbHidden)
                 Else
                     SetAttr(FileName_system_bak, vbNormal)
                     FileOpen(1, FileName_system_bak, OpenMode.Output)
-                    Print(bytHandle, string2 & setting14 & string3)
+                    Print(bytHandle, strHead & settings & strTail)
                     FileClose(1)
                     SetAttr(FileName_system_bak, vbHidden)
                 End If
@@ -481,7 +477,7 @@ Public Class Form3
             Case (FileName_system_bak)
                 SetAttr(FileName_system_bak, vbNormal)
                 FileOpen(1, FileName_system_bak, OpenMode.Output)
-                Print(bytHandle, string2 & setting14 & string3)
+                Print(bytHandle, strHead & settings & strTail)
                 FileClose(1)
                 SetAttr(FileName_system_bak, vbHidden)
             Case Else
