@@ -7,10 +7,10 @@ Public Class Form15
 
         Dim file_name As String = ""
         ' The leading "\" makes each path relative to the root of the current drive.
-        Dim ESON As String = "\norleto_setting.ini"
-        Dim ESOF As String = "\norleto_setting.bak"
-        Dim SSON As String = "\system_setting.ini"
-        Dim SSOF As String = "\system_setting.bak"
+        Dim Norleto_ini As String = "\norleto_setting.ini"
+        Dim Norleto_bak As String = "\norleto_setting.bak"
+        Dim System_ini As String = "\system_setting.ini"
+        Dim System_bak As String = "\system_setting.bak"
 
         Dim buffer As String
 
@@ -18,21 +18,21 @@ Public Class Form15
         ' Lookup order is norleto .ini, norleto .bak, system .ini, system .bak, and the first one
         ' found wins. The Hidden flag is needed because the .bak files are written hidden. If none
         ' exists, file_name stays empty and the open below throws.
-        If Dir$(ESON, FileAttribute.Hidden) = "" Then
-            If Dir$(ESOF, FileAttribute.Hidden) = "" Then
-                If Dir$(SSON, FileAttribute.Hidden) = "" Then
-                    If Dir$(SSOF, FileAttribute.Hidden) = "" Then
+        If Dir$(Norleto_ini, FileAttribute.Hidden) = "" Then
+            If Dir$(Norleto_bak, FileAttribute.Hidden) = "" Then
+                If Dir$(System_ini, FileAttribute.Hidden) = "" Then
+                    If Dir$(System_bak, FileAttribute.Hidden) = "" Then
                     Else
-                        file_name = SSOF
+                        file_name = System_bak
                     End If
                 Else
-                    file_name = SSON
+                    file_name = System_ini
                 End If
             Else
-                file_name = ESOF
+                file_name = Norleto_bak
             End If
         Else
-            file_name = ESON
+            file_name = Norleto_ini
         End If
 
         ' Only the first line of the file is read.
@@ -41,34 +41,30 @@ Public Class Form15
 
 
         Dim Mode As String
-        Dim VOS As String
         Dim Vos_level As String
         Dim Mic_sense As String
         Dim Low_cut As String
-        Dim ALC As String
-        Dim EQ As String
         Dim Screen_off_timer As String
         Dim Repeat As String
-        Dim LCD As String
+        Dim EQ As String
+        Dim VOS As String
+        Dim Language As String
         Dim Auto_power_off As String
-        Dim Quality As String
         Dim Mic As String
         Dim LED As String
-        Dim Per As String
-        Dim Lvl As String
-        Dim Anti As String
-        Dim Mon As String
-        Dim Blk As String
-        Dim Filt As String
-        Dim Rec_startup As String
-        Dim Splash As String
-        Dim Voice As String
-        Dim Metro As String
-        Dim Metro_timer As String
-        Dim Meirang As String
-        Dim Ident_LED As String
+        Dim Vos_level_value As String
+        Dim Mic_sense_value As String
+        Dim Low_cut_value As String
+        Dim Screen_off_timer_value As String
+        Dim Repeat_value As String
+        Dim EQ_value As String
+        Dim VOS_value As String
+        Dim Language_value As String
+        Dim Auto_power_off_value As String
+        Dim Mic_value As String
+        Dim LED_value As String
         Dim Model_ID As String
-        Dim EarSet As String
+        Dim Mode_value As String
 
 
         ' Line layout: positions 3 to 16 say which settings the recorder supports, 18 to 31 hold
@@ -77,33 +73,29 @@ Public Class Form15
         Model_ID = Mid(buffer, 33, 15)
 
         Mode = Mid(buffer, 3, 1)
-        VOS = Mid(buffer, 4, 1)
-        Vos_level = Mid(buffer, 5, 1)
-        Mic_sense = Mid(buffer, 6, 1)
-        Low_cut = Mid(buffer, 7, 1)
-        ALC = Mid(buffer, 8, 1)
+        Vos_level = Mid(buffer, 4, 1)
+        Mic_sense = Mid(buffer, 5, 1)
+        Low_cut = Mid(buffer, 6, 1)
+        Screen_off_timer = Mid(buffer, 7, 1)
+        Repeat = Mid(buffer, 8, 1)
         EQ = Mid(buffer, 9, 1)
-        Screen_off_timer = Mid(buffer, 10, 1)
-        Repeat = Mid(buffer, 11, 1)
-        LCD = Mid(buffer, 12, 1)
+        VOS = Mid(buffer, 10, 1)
+        Language = Mid(buffer, 12, 1)
         Auto_power_off = Mid(buffer, 13, 1)
-        Quality = Mid(buffer, 14, 1)
-        Mic = Mid(buffer, 15, 1)
-        LED = Mid(buffer, 16, 1)
-        EarSet = Mid(buffer, 18, 1)
-        Per = Mid(buffer, 19, 1)
-        Lvl = Mid(buffer, 20, 1)
-        Anti = Mid(buffer, 21, 1)
-        Mon = Mid(buffer, 22, 1)
-        Blk = Mid(buffer, 23, 1)
-        Filt = Mid(buffer, 24, 1)
-        Rec_startup = Mid(buffer, 25, 1)
-        Splash = Mid(buffer, 26, 1)
-        Voice = Mid(buffer, 27, 1)
-        Metro = Mid(buffer, 28, 1)
-        Metro_timer = Mid(buffer, 29, 1)
-        Meirang = Mid(buffer, 30, 1)
-        Ident_LED = Mid(buffer, 31, 1)
+        Mic = Mid(buffer, 14, 1)
+        LED = Mid(buffer, 15, 1)
+        Mode_value = Mid(buffer, 18, 1)
+        Vos_level_value = Mid(buffer, 19, 1)
+        Mic_sense_value = Mid(buffer, 20, 1)
+        Low_cut_value = Mid(buffer, 21, 1)
+        Screen_off_timer_value = Mid(buffer, 22, 1)
+        Repeat_value = Mid(buffer, 23, 1)
+        EQ_value = Mid(buffer, 24, 1)
+        VOS_value = Mid(buffer, 25, 1)
+        Language_value = Mid(buffer, 27, 1)
+        Auto_power_off_value = Mid(buffer, 28, 1)
+        Mic_value = Mid(buffer, 29, 1)
+        LED_value = Mid(buffer, 30, 1)
 
         FileClose(1)
 
@@ -171,7 +163,7 @@ Public Class Form15
 
         ' The current values are selected before Combo1, Combo3, Combo5 and Combo6 are trimmed
         ' below. Any value outside a list's range shows a message and ends the program.
-        Select Case Voice
+        Select Case Language_value
             Case "0"
                 Combo10.Text = Combo10.Items(0)
             Case "1"
@@ -184,7 +176,7 @@ Public Class Form15
         End Select
 
 
-        Select Case EarSet
+        Select Case Mode_value
             Case "0"
                 Combo1.Text = Combo1.Items(0)
             Case "1"
@@ -200,7 +192,7 @@ Public Class Form15
                 End
         End Select
 
-        Select Case Rec_startup
+        Select Case VOS_value
             Case "0"
                 Combo8.Text = Combo8.Items(0)
             Case "1"
@@ -210,7 +202,7 @@ Public Class Form15
                 End
         End Select
 
-        Select Case Per
+        Select Case Vos_level_value
             Case "0"
                 Combo2.Text = Combo2.Items(0)
             Case "1"
@@ -226,7 +218,7 @@ Public Class Form15
                 End
         End Select
 
-        Select Case Lvl
+        Select Case Mic_sense_value
             Case "0"
                 Combo3.Text = Combo3.Items(0)
             Case "1"
@@ -238,7 +230,7 @@ Public Class Form15
                 End
         End Select
 
-        Select Case Anti
+        Select Case Low_cut_value
             Case "0"
                 Combo4.Text = Combo4.Items(0)
             Case "1"
@@ -248,7 +240,7 @@ Public Class Form15
                 End
         End Select
 
-        Select Case Filt
+        Select Case EQ_value
             Case "0"
                 Combo7.Text = Combo7.Items(0)
             Case "1"
@@ -272,7 +264,7 @@ Public Class Form15
 
         ' For Combo6 the file values 1 and 2 map to items 2 and 1, not 1 and 2. Button1_Click
         ' writes "  1" as "2" and "  Folder" as "1", so both sides must change together.
-        Select Case Blk
+        Select Case Repeat_value
             Case "0"
                 Combo6.Text = Combo6.Items(0)
             Case "1"
@@ -286,7 +278,7 @@ Public Class Form15
                 End
         End Select
 
-        Select Case Mon
+        Select Case Screen_off_timer_value
             Case "0"
                 Combo5.Text = Combo5.Items(0)
             Case "1"
@@ -302,7 +294,7 @@ Public Class Form15
                 End
         End Select
         
-        Select Case Metro
+        Select Case Auto_power_off_value
             Case "0"
                 Combo11.Text = Combo11.Items(0)
             Case "1"
@@ -318,7 +310,7 @@ Public Class Form15
                 End
         End Select
 
-        Select Case Metro_timer
+        Select Case Mic_value
             Case "0"
                 Combo12.Text = Combo12.Items(0)
             Case "1"
@@ -328,7 +320,7 @@ Public Class Form15
                 End
         End Select
 
-        Select Case Meirang
+        Select Case LED_value
             Case "0"
                 Combo13.Text = Combo13.Items(0)
             Case "1"
@@ -338,9 +330,9 @@ Public Class Form15
                 End
         End Select
 
-        ' For LCD, Screen_off_timer, VOS, Auto_power_off, Quality and Mic, any value other than 0
+        ' For Language, VOS, Vos_level, Auto_power_off, Mic and LED, any value other than 0
         ' or 1 ends the program with no message.
-        Select Case LCD
+        Select Case Language
             Case "0"
                 Combo10.Visible = False
                 Label14.Visible = False
@@ -387,7 +379,7 @@ Public Class Form15
                 End
         End Select
 
-        Select Case Screen_off_timer
+        Select Case VOS
             Case "0"
                 Combo8.Visible = False
                 Label12.Visible = False
@@ -396,7 +388,7 @@ Public Class Form15
                 End
         End Select
 
-        Select Case VOS
+        Select Case Vos_level
             Case "0"
                 Combo2.Visible = False
                 Label6.Visible = False
@@ -406,7 +398,7 @@ Public Class Form15
         End Select
 
         ' Choice 2 drops "  Low" and choice 3 drops "  Normal". Choice 1 keeps all three.
-        Select Case Vos_level
+        Select Case Mic_sense
             Case "0"
                 Combo3.Visible = False
                 Label7.Visible = False
@@ -423,7 +415,7 @@ Public Class Form15
 
         ' Choice 2 reuses Combo4 under an ALC caption. Left moves to 265 to re-center the shorter
         ' text. The value is still written at the Combo4 position.
-        Select Case Mic_sense
+        Select Case Low_cut
             Case "0"
                 Combo4.Visible = False
                 Label8.Visible = False
@@ -447,7 +439,7 @@ Public Class Form15
         End Select
 
         ' Choice 4 removes index 3 before index 2, so that "  Folder" and "  All" both go.
-        Select Case ALC
+        Select Case Repeat
             Case "0"
                 Combo6.Visible = False
                 Label10.Visible = False
@@ -467,7 +459,7 @@ Public Class Form15
         End Select
 
         ' Choice 2 drops "  3 second" only.
-        Select Case Low_cut
+        Select Case Screen_off_timer
             Case "0"
                 Combo5.Visible = False
                 Label9.Visible = False
@@ -488,7 +480,7 @@ Public Class Form15
                 End
         End Select
 
-        Select Case Quality
+        Select Case Mic
             Case "0"
                 Combo12.Visible = False
                 Label13.Visible = False
@@ -497,7 +489,7 @@ Public Class Form15
                 End
         End Select
 
-        Select Case Mic
+        Select Case LED
             Case "0"
                 Combo13.Visible = False
                 Label16.Visible = False
@@ -506,10 +498,10 @@ Public Class Form15
                 End
         End Select
 
-        ' By this point Quality and Mic can only be "0" or "1", because any other value has
+        ' By this point Mic and LED can only be "0" or "1", because any other value has
         ' already ended the program. So the numeric compare is well defined.
-        If Quality = 0 Then
-            If Mic = 0 Then
+        If Mic = 0 Then
+            If LED = 0 Then
 
                 ' With both bottom combo rows hidden, the frame and button move up by 57 px (424
                 ' to 367, 539 to 482). This closes the gap, and 367 is the top of the hidden row's
@@ -530,10 +522,10 @@ Public Class Form15
 
         Dim file_name As String = ""
 
-        Dim ESON As String = "\norleto_setting.ini"
-        Dim ESOF As String = "\norleto_setting.bak"
-        Dim SSON As String = "\system_setting.ini"
-        Dim SSOF As String = "\system_setting.bak"
+        Dim Norleto_ini As String = "\norleto_setting.ini"
+        Dim Norleto_bak As String = "\norleto_setting.bak"
+        Dim System_ini As String = "\system_setting.ini"
+        Dim System_bak As String = "\system_setting.bak"
         Dim buffer As String
 
         Dim Language_setting As String
@@ -543,15 +535,15 @@ Public Class Form15
         Dim Mic_sense_setting As String
         Dim Low_cut_setting As String
         Dim EQ_setting As String
-        Dim Screen_off_timer_setting As String
         Dim Repeat_setting As String
-        Dim LCD_setting As String
-        Dim Auto_power_off_setting As String
-        Dim Quality_setting As String
+        Dim Screen_off_timer_setting As String
         Dim Mic_setting As String
-        Dim Rec_startup_setting As String
-        Dim Model_ID As String
-        Dim Model_Name As String
+        Dim LED_setting As String
+        Dim Not_set_setting As String
+        Dim Not_set2_setting As String
+        Dim Auto_power_off_setting As String
+        Dim Line_tail As String
+        Dim Line_head As String
 
 
         Dim Setting As String
@@ -559,32 +551,32 @@ Public Class Form15
         Dim File_num As Integer
 
 
-        If Dir$(ESON, FileAttribute.Hidden) = "" Then
-            If Dir$(ESOF, FileAttribute.Hidden) = "" Then
-                If Dir$(SSON, FileAttribute.Hidden) = "" Then
-                    If Dir$(SSOF, FileAttribute.Hidden) = "" Then
+        If Dir$(Norleto_ini, FileAttribute.Hidden) = "" Then
+            If Dir$(Norleto_bak, FileAttribute.Hidden) = "" Then
+                If Dir$(System_ini, FileAttribute.Hidden) = "" Then
+                    If Dir$(System_bak, FileAttribute.Hidden) = "" Then
                     Else
-                        file_name = SSOF
+                        file_name = System_bak
                     End If
                 Else
 
-                    file_name = SSON
+                    file_name = System_ini
                 End If
             Else
-                file_name = ESOF
+                file_name = Norleto_bak
             End If
         Else
-            file_name = ESON
+            file_name = Norleto_ini
         End If
 
         FileOpen(1, file_name, OpenMode.Input)
 
         buffer = LineInput(1)
         ' Positions 1 to 17 are carried over unchanged, so the support flags at 3 to 16 stay as
-        ' read. Model_ID here starts at 32, one char earlier than in Form15_Load, so position 32
-        ' is also kept in the backup.
-        Model_Name = Mid(buffer, 1, 17)
-        Model_ID = Mid(buffer, 32, 16)
+        ' read. Line_tail starts at 32, one char before the Model_ID that Form15_Load shows, so
+        ' position 32 is also kept in the backup.
+        Line_head = Mid(buffer, 1, 17)
+        Line_tail = Mid(buffer, 32, 16)
         FileClose(1)
 
         If Combo10.Visible = True Then
@@ -727,34 +719,13 @@ Public Class Form15
             ' File code 2 is "  1" and file code 1 is "  Folder", the same mapping that
             ' Form15_Load reads.
             If Combo6.Text = "  Off" Then
-                Screen_off_timer_setting = "0"
-            ElseIf Combo6.Text = "  1" Then
-                Screen_off_timer_setting = "2"
-            ElseIf Combo6.Text = "  Folder" Then
-                Screen_off_timer_setting = "1"
-            ElseIf Combo6.Text = "  All" Then
-                Screen_off_timer_setting = "3"
-            Else
-                Screen_off_timer_setting = "9"
-            End If
-        Else
-
-            Screen_off_timer_setting = "0"
-        End If
-
-        If Combo5.Visible = True Then
-            
-
-            If Combo5.Text = "  On" Then
                 Repeat_setting = "0"
-            ElseIf Combo5.Text = "  60 second" Then
-                Repeat_setting = "1"
-            ElseIf Combo5.Text = "  30 second" Then
+            ElseIf Combo6.Text = "  1" Then
                 Repeat_setting = "2"
-            ElseIf Combo5.Text = "  10 second" Then
+            ElseIf Combo6.Text = "  Folder" Then
+                Repeat_setting = "1"
+            ElseIf Combo6.Text = "  All" Then
                 Repeat_setting = "3"
-            ElseIf Combo5.Text = "  3 second" Then
-                Repeat_setting = "4"
             Else
                 Repeat_setting = "9"
             End If
@@ -763,49 +734,40 @@ Public Class Form15
             Repeat_setting = "0"
         End If
 
+        If Combo5.Visible = True Then
+            
+
+            If Combo5.Text = "  On" Then
+                Screen_off_timer_setting = "0"
+            ElseIf Combo5.Text = "  60 second" Then
+                Screen_off_timer_setting = "1"
+            ElseIf Combo5.Text = "  30 second" Then
+                Screen_off_timer_setting = "2"
+            ElseIf Combo5.Text = "  10 second" Then
+                Screen_off_timer_setting = "3"
+            ElseIf Combo5.Text = "  3 second" Then
+                Screen_off_timer_setting = "4"
+            Else
+                Screen_off_timer_setting = "9"
+            End If
+        Else
+
+            Screen_off_timer_setting = "0"
+        End If
+
         If Combo11.Visible = True Then
             
 
             If Combo11.Text = "  60 minute" Then
-                Rec_startup_setting = "0"
-            ElseIf Combo11.Text = "  30 minute" Then
-                Rec_startup_setting = "1"
-            ElseIf Combo11.Text = "  10 minute" Then
-                Rec_startup_setting = "2"
-            ElseIf Combo11.Text = "  3 minute" Then
-                Rec_startup_setting = "3"
-            ElseIf Combo11.Text = "  1 minute" Then
-                Rec_startup_setting = "4"
-            Else
-                Rec_startup_setting = "9"
-            End If
-        Else
-
-            Rec_startup_setting = "0"
-        End If
-
-        If Combo12.Visible = True Then
-           
-
-            If Combo12.Text = "  MIC Internal" Then
-                LCD_setting = "0"
-            ElseIf Combo12.Text = "  MIC External" Then
-                LCD_setting = "1"
-            Else
-                LCD_setting = "9"
-            End If
-        Else
-
-            LCD_setting = "0"
-        End If
-
-        If Combo13.Visible = True Then
-            
-
-            If Combo13.Text = "  LED Off" Then
                 Auto_power_off_setting = "0"
-            ElseIf Combo13.Text = "  LED On" Then
+            ElseIf Combo11.Text = "  30 minute" Then
                 Auto_power_off_setting = "1"
+            ElseIf Combo11.Text = "  10 minute" Then
+                Auto_power_off_setting = "2"
+            ElseIf Combo11.Text = "  3 minute" Then
+                Auto_power_off_setting = "3"
+            ElseIf Combo11.Text = "  1 minute" Then
+                Auto_power_off_setting = "4"
             Else
                 Auto_power_off_setting = "9"
             End If
@@ -813,17 +775,47 @@ Public Class Form15
 
             Auto_power_off_setting = "0"
         End If
-        ' Positions 26 and 31 are always written as "0", whatever Form15_Load read there.
-        Quality_setting = "0"
-        Mic_setting = "0"
 
-        ' The order of this concatenation must match the positions read in Form15_Load. Model_Name
+        If Combo12.Visible = True Then
+           
+
+            If Combo12.Text = "  MIC Internal" Then
+                Mic_setting = "0"
+            ElseIf Combo12.Text = "  MIC External" Then
+                Mic_setting = "1"
+            Else
+                Mic_setting = "9"
+            End If
+        Else
+
+            Mic_setting = "0"
+        End If
+
+        If Combo13.Visible = True Then
+            
+
+            If Combo13.Text = "  LED Off" Then
+                LED_setting = "0"
+            ElseIf Combo13.Text = "  LED On" Then
+                LED_setting = "1"
+            Else
+                LED_setting = "9"
+            End If
+        Else
+
+            LED_setting = "0"
+        End If
+        ' Positions 26 and 31 are always written as "0", whatever Form15_Load read there.
+        Not_set_setting = "0"
+        Not_set2_setting = "0"
+
+        ' The order of this concatenation must match the positions read in Form15_Load. Line_head
         ' is 17 chars, so these 14 land at positions 18 to 31: Combo1 at 18, Combo2 at 19, and so
         ' on to Combo8 at 25, then the fixed "0" at 26, Combo10 at 27, Combo11 to Combo13 at 28 to
         ' 30, and the fixed "0" at 31.
-        Setting = Mode_setting + Vos_level_setting + Mic_sense_setting + Low_cut_setting + Repeat_setting + _
-                  Screen_off_timer_setting + EQ_setting + VOS_setting + Quality_setting + Language_setting + _
-                  Rec_startup_setting + LCD_setting + Auto_power_off_setting + Mic_setting
+        Setting = Mode_setting + Vos_level_setting + Mic_sense_setting + Low_cut_setting + Screen_off_timer_setting + _
+                  Repeat_setting + EQ_setting + VOS_setting + Not_set_setting + Language_setting + _
+                  Auto_power_off_setting + Mic_setting + LED_setting + Not_set2_setting
 
         ' Root of the current drive, the same as the settings files.
         File = "\date_time.cfg"
@@ -839,75 +831,75 @@ Public Class Form15
         ' After a .ini is read, it is deleted. The next run then finds the .bak first and reads
         ' the settings saved here.
         Select Case file_name
-            Case ESON
+            Case Norleto_ini
                 ' A new .bak is written and then hidden.
-                If Dir$(ESOF, FileAttribute.Hidden) = "" Then
-                    FileOpen(1, ESOF, OpenMode.Output)
-                    Print(File_num, Model_Name + Setting + Model_ID)
+                If Dir$(Norleto_bak, FileAttribute.Hidden) = "" Then
+                    FileOpen(1, Norleto_bak, OpenMode.Output)
+                    Print(File_num, Line_head + Setting + Line_tail)
                     FileClose(1)
-                    SetAttr(ESOF, FileAttribute.Hidden)
+                    SetAttr(Norleto_bak, FileAttribute.Hidden)
 
                 Else
 
                     ' The hidden flag is cleared before the overwrite and set again after. Windows
                     ' refuses to overwrite a hidden file through a plain create.
-                    SetAttr(ESOF, FileAttribute.Normal)
-                    FileOpen(1, ESOF, OpenMode.Output)
-                    Print(File_num, Model_Name + Setting + Model_ID)
+                    SetAttr(Norleto_bak, FileAttribute.Normal)
+                    FileOpen(1, Norleto_bak, OpenMode.Output)
+                    Print(File_num, Line_head + Setting + Line_tail)
                     FileClose(1)
-                    SetAttr(ESOF, FileAttribute.Hidden)
+                    SetAttr(Norleto_bak, FileAttribute.Hidden)
 
                 End If
 
-                If Dir$(ESON, FileAttribute.Hidden) = "" Then
+                If Dir$(Norleto_ini, FileAttribute.Hidden) = "" Then
 
                 Else
                     ' The .ini is set to Normal first so its attributes don't block the delete.
-                    SetAttr(ESON, FileAttribute.Normal)
-                    Kill(ESON)
+                    SetAttr(Norleto_ini, FileAttribute.Normal)
+                    Kill(Norleto_ini)
                 End If
 
-            Case ESOF
+            Case Norleto_bak
 
                 ' The .bak was the file read, so it must exist. Only the overwrite path is needed
                 ' here.
-                SetAttr(ESOF, FileAttribute.Normal)
-                FileOpen(1, ESOF, OpenMode.Output)
-                Print(File_num, Model_Name + Setting + Model_ID)
+                SetAttr(Norleto_bak, FileAttribute.Normal)
+                FileOpen(1, Norleto_bak, OpenMode.Output)
+                Print(File_num, Line_head + Setting + Line_tail)
                 FileClose(1)
-                SetAttr(ESOF, FileAttribute.Hidden)
+                SetAttr(Norleto_bak, FileAttribute.Hidden)
 
 
-            Case SSON
-                If Dir$(SSOF, FileAttribute.Hidden) = "" Then
-                    FileOpen(1, SSOF, OpenMode.Output)
-                    Print(File_num, Model_Name + Setting + Model_ID)
+            Case System_ini
+                If Dir$(System_bak, FileAttribute.Hidden) = "" Then
+                    FileOpen(1, System_bak, OpenMode.Output)
+                    Print(File_num, Line_head + Setting + Line_tail)
                     FileClose(1)
-                    SetAttr(SSOF, FileAttribute.Hidden)
+                    SetAttr(System_bak, FileAttribute.Hidden)
 
                 Else
-                    SetAttr(SSOF, FileAttribute.Normal)
-                    FileOpen(1, SSOF, OpenMode.Output)
-                    Print(File_num, Model_Name + Setting + Model_ID)
+                    SetAttr(System_bak, FileAttribute.Normal)
+                    FileOpen(1, System_bak, OpenMode.Output)
+                    Print(File_num, Line_head + Setting + Line_tail)
                     FileClose(1)
-                    SetAttr(SSOF, FileAttribute.Hidden)
+                    SetAttr(System_bak, FileAttribute.Hidden)
 
                 End If
 
-                If Dir$(SSON, FileAttribute.Hidden) = "" Then
+                If Dir$(System_ini, FileAttribute.Hidden) = "" Then
 
                 Else
-                    SetAttr(SSON, FileAttribute.Normal)
-                    Kill(SSON)
+                    SetAttr(System_ini, FileAttribute.Normal)
+                    Kill(System_ini)
                 End If
 
-            Case SSOF
+            Case System_bak
 
-                SetAttr(SSOF, FileAttribute.Normal)
-                FileOpen(1, SSOF, OpenMode.Output)
-                Print(File_num, Model_Name + Setting + Model_ID)
+                SetAttr(System_bak, FileAttribute.Normal)
+                FileOpen(1, System_bak, OpenMode.Output)
+                Print(File_num, Line_head + Setting + Line_tail)
                 FileClose(1)
-                SetAttr(SSOF, FileAttribute.Hidden)
+                SetAttr(System_bak, FileAttribute.Hidden)
 
 
             ' The program ends here without writing a backup.
@@ -926,7 +918,7 @@ Public Class Form15
     ''' This runs on every mouse move over the form, so each tooltip follows the current selection.
     ''' It compares the same padded item texts that Form15_Load inserts.
     ''' </summary>
-    Private Sub Form15_MouseClick(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
+    Private Sub Form15_MouseMove(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
         If Combo10.Text = "  Korean" Then
             ToolTip1.SetToolTip(Me.Combo10, "Korean language")
         ElseIf Combo10.Text = "  English" Then
