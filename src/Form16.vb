@@ -39,13 +39,13 @@ Public Class Form16
         ' If none of the four files exists, where is still empty at this point.
         FileOpen(1, where, OpenMode.Input) '파일열기
 
-        Dim use_mode, use_vos_level, use_mic_sens, use_low_cut, use_screen, use_repeat, use_equl, use_vos, use_lock, use_lang, use_pwr_timer, use_mic_num, use_led, use_face, cur_mode, vos_level, mic_sens, low_cut, screen, repeat, equl, vos, lock, lang, pwr_timer, mic_num, led, face, file_name As String
+        Dim use_mode, use_vos_level, use_mic_sens, use_low_cut, use_screen, use_repeat, use_equl, use_vos, use_lock, use_lang, use_pwr_timer, use_mic_num, use_led, use_face, cur_mode, vos_level, mic_sens, low_cut, screen, repeat, equl, vos, lock, lang, pwr_timer, mic_num, led, face, version As String
         ' Only the first line is read. Its layout, counting from 1: chars 3-16 are the 14 support
         ' flags (use_*), chars 18-31 are the 14 current values in the same order, and chars 33-47
         ' are the text shown as the version. Chars 1-2, 17 and 32 are not read here, but
         ' Button1_Click copies them back.
         str = LineInput(1) '해당위치로부터 1줄을 읽어와서 str에 저장
-        file_name = Mid(str, 33, 15)
+        version = Mid(str, 33, 15)
         use_mode = Mid(str, 3, 1)
         use_vos_level = Mid(str, 4, 1)
         use_mic_sens = Mid(str, 5, 1)
@@ -78,7 +78,7 @@ Public Class Form16
 
         ' Edits made in TextBox1 are not saved, because Button1_Click copies these characters
         ' straight from the file.
-        TextBox1.Text = file_name
+        TextBox1.Text = version
 
         ' Item texts, leading spaces included, are matched character for character in
         ' Button1_Click and in the tooltip handler. Change all three together.
@@ -527,12 +527,11 @@ Public Class Form16
 
         FileOpen(1, where, OpenMode.Input) '파일열기
         str = LineInput(1) '해당위치로부터 1줄을 읽어와서 str에 저장
-        Dim file_name, file_number As String
+        Dim line_head, line_tail As String
         ' Chars 1-17 and 32-47 are kept as they are. Together with the 14-character setting_data
-        ' they rebuild a 47-character line in which only chars 18-31 are replaced. This file_name
-        ' differs from the one in Form16_Load, which holds chars 33-47.
-        file_name = Mid(str, 1, 17)
-        file_number = Mid(str, 32, 16)
+        ' they rebuild a 47-character line in which only chars 18-31 are replaced.
+        line_head = Mid(str, 1, 17)
+        line_tail = Mid(str, 32, 16)
         FileClose(1) '파일을 닫습니다
 
         Dim lang, cur_mode, face, vos, vos_level, mic_sens, low_cut, repeat, equl, screen, lock, mic_num, led, pwr_timer As String
@@ -758,7 +757,7 @@ Public Class Form16
 
                 If Dir(f_PathName1, FileAttribute.Hidden) = "" Then
                     FileOpen(1, f_PathName1, OpenMode.Output)
-                    Print(file_free, file_name & setting_data & file_number)
+                    Print(file_free, line_head & setting_data & line_tail)
                     FileClose(1)
                     SetAttr(f_PathName1, vbHidden)
                 Else
@@ -766,7 +765,7 @@ Public Class Form16
                     ' for output, and it is set again after writing.
                     SetAttr(f_PathName1, vbNormal)
                     FileOpen(1, f_PathName1, OpenMode.Output)
-                    Print(file_free, file_name & setting_data & file_number)
+                    Print(file_free, line_head & setting_data & line_tail)
                     FileClose(1)
                     SetAttr(f_PathName1, vbHidden)
                 End If
@@ -781,7 +780,7 @@ Public Class Form16
 
                 SetAttr(f_PathName1, vbNormal)
                 FileOpen(1, f_PathName1, OpenMode.Output)
-                Print(file_free, file_name & setting_data & file_number)
+                Print(file_free, line_head & setting_data & line_tail)
                 FileClose(1)
                 SetAttr(f_PathName1, vbHidden)
 
@@ -789,13 +788,13 @@ Public Class Form16
 
                 If Dir(f_PathName3, FileAttribute.Hidden) = "" Then
                     FileOpen(1, f_PathName3, OpenMode.Output)
-                    Print(file_free, file_name & setting_data & file_number)
+                    Print(file_free, line_head & setting_data & line_tail)
                     FileClose(1)
                     SetAttr(f_PathName3, vbHidden)
                 Else
                     SetAttr(f_PathName3, vbNormal)
                     FileOpen(1, f_PathName3, OpenMode.Output)
-                    Print(file_free, file_name & setting_data & file_number)
+                    Print(file_free, line_head & setting_data & line_tail)
                     FileClose(1)
                     SetAttr(f_PathName3, vbHidden)
                 End If
@@ -810,7 +809,7 @@ Public Class Form16
 
                 SetAttr(f_PathName3, vbNormal)
                 FileOpen(1, f_PathName3, OpenMode.Output)
-                Print(file_free, file_name & setting_data & file_number)
+                Print(file_free, line_head & setting_data & line_tail)
                 FileClose(1)
                 SetAttr(f_PathName3, vbHidden)
 
@@ -835,7 +834,7 @@ Public Class Form16
     ''' Despite its name, this handles MouseMove, so the tooltips follow the current selections
     ''' whenever the pointer moves over the form itself.
     ''' </summary>
-    Private Sub Form16_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
+    Private Sub Form16_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
         '툴팁 설정
         If Combo10.Text = "  Korean" Then
             ToolTip1.SetToolTip(Combo10, "Korean language")
