@@ -59,10 +59,10 @@ Public Class Form17
         '-----------------------------------------------------------------
 
         '-----------------------------------------------------------------
-        Dim str1, str2, str3, str4, str5, str6, str7, str8, str9, str10, str11, str12, str13, str14, str15, str16, sValue4, sValue5, sValue6, sValue7, sValue8, str_E_alldata As String
-        Dim str17, str18, str19, str20, str21, str22, str23 As String
-        Dim str24, str25, str26, str27, str28 As String
-        Dim str29, str30, str31, str32 As String
+        Dim strVariant, strUseMode, strUseVosLevel, strUseMicSense, strUseRecIndicator, strUseVos, strUseSchedule, strUseTheme, strHour, strMin, str_E_alldata As String
+        Dim strMode, strVosLevel, strMicSense, strRecIndicator As String
+        Dim strVos, strVersion As String
+        Dim strSchedule, strTheme As String
         Dim sValue As String
         Dim i As Integer
         '-----------------------------------------------------------------
@@ -97,69 +97,44 @@ Public Class Form17
         ' Only the first line is read. Positions are 1-based: 1-17 serial block, 18-32 current
         ' settings, 33-40 version text, 41-44 hour and minute. Mid returns an empty string for
         ' positions past the end of a short line.
-        str27 = Mid(str_E_alldata, 33, 40 - 33 + 1)
+        strVersion = Mid(str_E_alldata, 33, 8)
         ' Positions 2-17 are capability flags inside the 17-character block that Button1_Click
         ' copies back unchanged, so saving never alters them.
-        str1 = Mid(str_E_alldata, 2, 2 - 2 + 1)
-        str2 = Mid(str_E_alldata, 3, 3 - 3 + 1)
-        str3 = Mid(str_E_alldata, 4, 4 - 4 + 1)
-        str4 = Mid(str_E_alldata, 5, 5 - 5 + 1)
-
-        str5 = Mid(str_E_alldata, 6, 6 - 6 + 1)
-        str6 = Mid(str_E_alldata, 7, 7 - 7 + 1)
-        str7 = Mid(str_E_alldata, 8, 8 - 8 + 1)
-        str8 = Mid(str_E_alldata, 9, 9 - 9 + 1)
-
-        str9 = Mid(str_E_alldata, 10, 10 - 10 + 1)
-        str10 = Mid(str_E_alldata, 11, 11 - 11 + 1)
-        str11 = Mid(str_E_alldata, 12, 12 - 12 + 1)
-        str12 = Mid(str_E_alldata, 13, 13 - 13 + 1)
-
-
-        str13 = Mid(str_E_alldata, 14, 14 - 14 + 1)
-        str14 = Mid(str_E_alldata, 15, 15 - 15 + 1)
-        str15 = Mid(str_E_alldata, 16, 16 - 16 + 1)
-        str16 = Mid(str_E_alldata, 17, 17 - 17 + 1)
+        strVariant = Mid(str_E_alldata, 2, 1)
+        strUseMode = Mid(str_E_alldata, 3, 1)
+        strUseVosLevel = Mid(str_E_alldata, 4, 1)
+        strUseMicSense = Mid(str_E_alldata, 5, 1)
+        strUseRecIndicator = Mid(str_E_alldata, 7, 1)
+        strUseVos = Mid(str_E_alldata, 10, 1)
+        strUseSchedule = Mid(str_E_alldata, 16, 1)
+        strUseTheme = Mid(str_E_alldata, 17, 1)
 
         ' Positions 18-32 hold the current settings that Button1_Click rewrites in the same order
-        ' as its str25.
-        str17 = Mid(str_E_alldata, 18, 18 - 18 + 1)
-        str18 = Mid(str_E_alldata, 19, 19 - 19 + 1)
-        str19 = Mid(str_E_alldata, 20, 20 - 20 + 1)
-        str20 = Mid(str_E_alldata, 21, 21 - 21 + 1)
-        str21 = Mid(str_E_alldata, 22, 22 - 22 + 1)
-        str22 = Mid(str_E_alldata, 23, 23 - 23 + 1)
-        str23 = Mid(str_E_alldata, 24, 24 - 24 + 1)
-
-        str24 = Mid(str_E_alldata, 25, 25 - 25 + 1)
-        str25 = Mid(str_E_alldata, 26, 26 - 26 + 1)
-        str26 = Mid(str_E_alldata, 27, 27 - 27 + 1)
-        str28 = Mid(str_E_alldata, 28, 28 - 28 + 1)
-
-        str29 = Mid(str_E_alldata, 29, 29 - 29 + 1)
-        str30 = Mid(str_E_alldata, 30, 30 - 30 + 1)
-        str31 = Mid(str_E_alldata, 31, 31 - 31 + 1)
-        str32 = Mid(str_E_alldata, 32, 32 - 32 + 1)
+        ' as its strSettings.
+        strMode = Mid(str_E_alldata, 18, 1)
+        strVosLevel = Mid(str_E_alldata, 19, 1)
+        strMicSense = Mid(str_E_alldata, 20, 1)
+        strRecIndicator = Mid(str_E_alldata, 22, 1)
+        strVos = Mid(str_E_alldata, 25, 1)
+        strSchedule = Mid(str_E_alldata, 31, 1)
+        strTheme = Mid(str_E_alldata, 32, 1)
 
         ' Two-digit, zero-padded text is compared as strings against the combo items.
-        sValue4 = Mid(str_E_alldata, 41, 42 - 41 + 1)   'Hour
-        sValue5 = Mid(str_E_alldata, 43, 44 - 43 + 1)   'Min
+        strHour = Mid(str_E_alldata, 41, 2)   'Hour
+        strMin = Mid(str_E_alldata, 43, 2)   'Min
 
-        sValue6 = Mid(str_E_alldata, 45, 46 - 45 + 1)
-        sValue7 = Mid(str_E_alldata, 47, 48 - 47 + 1)
-        sValue8 = Mid(str_E_alldata, 49, 50 - 49 + 1)
 
         '---------------------------------------------------------------------
         FileClose(1)
         '---------------------------------------------------------------------
 
-        TextBox1.Text = str27
+        TextBox1.Text = strVersion
         '--------------------------------------------------------------
 
 
         '===========================================================================================
 
-        Select Case str1
+        Select Case strVariant
             ' Compared as text. Any value other than "1" leaves both frames as they are.
             Case "1"
                 frame14.Visible = False         ' REC Indicator
@@ -179,8 +154,8 @@ Public Class Form17
                 sValue = CStr(i)
             End If
             Combo1.Items.Insert(i, sValue)
-            ' If no item equals sValue4, no hour is selected.
-            If sValue = sValue4 Then Combo1.Text = Combo1.Items(i)
+            ' If no item equals strHour, no hour is selected.
+            If sValue = strHour Then Combo1.Text = Combo1.Items(i)
         Next
 
         'Min combo box
@@ -199,7 +174,7 @@ Public Class Form17
         Combo2.Items.Insert(11, "55")
 
         ' Only five-minute steps are offered. Any other minute, such as "07", is shown as "00".
-        Select Case sValue5
+        Select Case strMin
 
             Case "00"
                 Combo2.Text = Combo2.Items(0)
@@ -242,7 +217,7 @@ Public Class Form17
         ' cases. A character that is not a number throws here instead of reaching Case Else. Cases
         ' 8 and 9 disable options rather than hide them, so those options stay visible but greyed
         ' out.
-        Select Case str2                        'Record mode options
+        Select Case strUseMode                        'Record mode options
 
             Case 0
                 Frame1.Visible = False
@@ -281,7 +256,7 @@ Public Class Form17
 
         '===========================================================================================
 
-        Select Case str4                          'Mic Sense
+        Select Case strUseMicSense                          'Mic Sense
             Case 0
                 Frame13.Visible = False
             Case 1
@@ -295,7 +270,7 @@ Public Class Form17
                 End
         End Select
 
-        Select Case str6   'REC Indicator
+        Select Case strUseRecIndicator   'REC Indicator
 
             Case 0
                 frame14.Visible = False
@@ -308,7 +283,7 @@ Public Class Form17
 
         '===========================================================================================
 
-        Select Case str9                          'VOS On/Off
+        Select Case strUseVos                          'VOS On/Off
             Case 0
                 Frame8.Visible = False
             Case 1
@@ -320,7 +295,7 @@ Public Class Form17
 
         '==========================================================================================
 
-        Select Case str3                          'VOS Level
+        Select Case strUseVosLevel                          'VOS Level
 
             Case 0
                 Frame2.Visible = False
@@ -332,7 +307,7 @@ Public Class Form17
         End Select
         '==========================================================================================
 
-        Select Case str15                         'Schedule Recording
+        Select Case strUseSchedule                         'Schedule Recording
 
             Case 0
                 Frame11.Visible = False
@@ -343,7 +318,7 @@ Public Class Form17
                 End
         End Select
         '==========================================================================================
-        Select Case str16                         'Theme
+        Select Case strUseTheme                         'Theme
 
             ' Without the Theme frame, Schedule Recording is widened to 643 so its right edge
             ' lands at 16 + 643 = 659, where Theme ended (417 + 242). Its controls are then spread
@@ -391,7 +366,7 @@ Public Class Form17
 
 
         '==========================================================================================
-        Select Case str17
+        Select Case strMode
             ' Position 18 holds the record mode: 0 to 4 select PCM, XHQ, HQ, SP, LP.
             Case 0
                 Option1.Checked = True
@@ -410,7 +385,7 @@ Public Class Form17
 
         '==========================================================================================
 
-        Select Case str24
+        Select Case strVos
             ' This must come after the VOS On/Off visibility is set, because
             ' Option34_CheckedChanged reads Frame8.Visible when it decides whether to disable the
             ' level options.
@@ -426,7 +401,7 @@ Public Class Form17
 
         ' Values 0 to 4 all mean the indicator is on and 5 means off. A save writes only 0 or 5,
         ' so values 1 to 4 come back as 0.
-        Select Case str21
+        Select Case strRecIndicator
             Case 0
                 Option18.Checked = True
             Case 1
@@ -444,7 +419,7 @@ Public Class Form17
                 End
         End Select
 
-        Select Case str18
+        Select Case strVosLevel
             Case 0
                 Option7.Checked = True
             Case 1
@@ -463,7 +438,7 @@ Public Class Form17
         ' Even values mean schedule off and odd values mean on. The duration item index is the
         ' value divided by 2, so "7" gives on with Items(3), "10". This runs after record mode and
         ' VOS are set, so Option42_CheckedChanged can move PCM to XHQ and VOS on to off.
-        Select Case str31
+        Select Case strSchedule
             Case 0
                 Option41.Checked = True
                 'Start Time 
@@ -575,7 +550,7 @@ Public Class Form17
         End Select
 
         ' 0 is High, 1 is Middle, 2 is Low.
-        Select Case str19
+        Select Case strMicSense
             Case 0
                 Option15.Checked = True
             Case 1
@@ -590,7 +565,7 @@ Public Class Form17
         ' The value is the theme (A = 0, B = 1, C = 2) plus 3 for the 12-hour clock, the same as
         ' the ImageList index. Checking these runs the theme handlers, and the picture is set
         ' again below in any case.
-        Select Case str32
+        Select Case strTheme
             Case 0                  '24 h 
                 Option12.Checked = True
                 Option22.Checked = True
@@ -685,18 +660,16 @@ Public Class Form17
         '------------------------------------------------------------------------------------
         FileOpen(1, strPath, OpenMode.Input)
 
-        ' These names do not match Form17_Load's. Here str1 is the record mode, while in
-        ' Form17_Load the record mode is str17 and str1 is a capability flag.
-        Dim str1, str2, str4, str10, str13, str14, str15, str16, str17, str18, str19, str20, str21, str22 As String
+        Dim strMode, strVosLevel, strMicSense, strVos, strRecIndicator, strSchedule, strNotSet1, strNotSet2, strNotSet3, strNotSet4, strNotSet5, strNotSet6, strNotSet7, strNotSet8 As String
         Dim str_E_alldata As String
-        Dim str27, str25 As String
+        Dim strVersion, strSettings As String
         Dim serialno As String
 
         str_E_alldata = LineInput(1)
         ' Characters 1 to 17, including the capability flags, and the version text at 33 to 40 are
         ' written back exactly as read.
         serialno = Mid(str_E_alldata, 1, 17)
-        str27 = Mid(str_E_alldata, 33, 40 - 33 + 1)
+        strVersion = Mid(str_E_alldata, 33, 8)
 
         FileClose(1)
 
@@ -707,72 +680,72 @@ Public Class Form17
             ' mode, so the next run would stop at its file-error message.
             Select Case True
                 Case Option1.Checked = True
-                    str1 = "0"
+                    strMode = "0"
                 Case Option2.Checked = True
-                    str1 = "1"
+                    strMode = "1"
                 Case Option3.Checked = True
-                    str1 = "2"
+                    strMode = "2"
                 Case Option4.Checked = True
-                    str1 = "3"
+                    strMode = "3"
                 Case Option5.Checked = True
-                    str1 = "4"
+                    strMode = "4"
                 Case Else
-                    str1 = "9"
+                    strMode = "9"
             End Select
         Else
-            str1 = "0"
+            strMode = "0"
         End If
 
         If Frame8.Visible = True Then
             Select Case True
                 Case Option34.Checked = True
-                    str10 = "0"
+                    strVos = "0"
                 Case Option35.Checked = True
-                    str10 = "1"
+                    strVos = "1"
 
                 Case Else
-                    str10 = "9"     ' Error
+                    strVos = "9"     ' Error
             End Select
         Else
-            str10 = "0"
+            strVos = "0"
         End If
 
         If Frame2.Visible = True Then
             Select Case True
                 Case Option7.Checked = True
-                    str2 = "0"
+                    strVosLevel = "0"
                 Case Option8.Checked = True
-                    str2 = "1"
+                    strVosLevel = "1"
                 Case Option9.Checked = True
-                    str2 = "2"
+                    strVosLevel = "2"
                 Case Option10.Checked = True
-                    str2 = "3"
+                    strVosLevel = "3"
                 Case Option11.Checked = True
-                    str2 = "4"
+                    strVosLevel = "4"
                 Case Else
-                    str2 = "9"
+                    strVosLevel = "9"
             End Select
         Else
-            str2 = "0"
+            strVosLevel = "0"
         End If
 
 
         If frame14.Visible = True Then             ' REC indicator
             Select Case True
                 Case Option18.Checked = True
-                    str13 = "0"              'rec On
+                    strRecIndicator = "0"              'rec On
                 Case Option19.Checked = True
                     ' 5 is the value Form17_Load reads as indicator off.
-                    str13 = "5"             'rec Off
+                    strRecIndicator = "5"             'rec Off
                 Case Else
-                    str13 = "9"     ' Error
+                    strRecIndicator = "9"     ' Error
             End Select
         Else
-            str13 = "0"
+            strRecIndicator = "0"
         End If
 
         ' Stays "0" (off, first duration) when Combo3 holds none of the listed texts.
-        str14 = "0"
+        strSchedule = "0"
 
         If Frame11.Visible = True Then               ' Scheduled recording
             If Option41.Checked = True Then      'Scheduled recording off
@@ -780,101 +753,101 @@ Public Class Form17
                 ' gives 3 × 2 + 1 = 7. This is the inverse of Form17_Load's decoding.
                 Select Case Combo3.Text
                     Case "01"
-                        str14 = "0"
+                        strSchedule = "0"
                     Case "02"
-                        str14 = "2"
+                        strSchedule = "2"
                     Case "05"
-                        str14 = "4"
+                        strSchedule = "4"
                     Case "10"
-                        str14 = "6"
+                        strSchedule = "6"
                     Case "20"
-                        str14 = "8"
+                        strSchedule = "8"
                 End Select
             ElseIf Option42.Checked = True Then
                 Select Case Combo3.Text
                     Case "01"
-                        str14 = "1"
+                        strSchedule = "1"
                     Case "02"
-                        str14 = "3"
+                        strSchedule = "3"
                     Case "05"
-                        str14 = "5"
+                        strSchedule = "5"
                     Case "10"
-                        str14 = "7"
+                        strSchedule = "7"
                     Case "20"
-                        str14 = "9"
+                        strSchedule = "9"
                 End Select
             Else
-                str14 = "0"
+                strSchedule = "0"
             End If
         Else
-            str14 = "0"
+            strSchedule = "0"
         End If
 
         '==========================================================================================
         If Frame13.Visible = True Then
             Select Case True
                 Case Option15.Checked = True
-                    str4 = "0"
+                    strMicSense = "0"
                 Case Option16.Checked = True
-                    str4 = "1"          ' Middle
+                    strMicSense = "1"          ' Middle
                 Case Option17.Checked = True
-                    str4 = "2"
+                    strMicSense = "2"
                 Case Else
                     ' When nothing is checked this falls back to High ("0") instead of "9".
-                    str4 = "0"
+                    strMicSense = "0"
             End Select
         Else
-            str4 = "0"
+            strMicSense = "0"
         End If
 
-        Dim str42 As String
-        str42 = "0"
+        Dim strTheme As String
+        strTheme = "0"
         'Theme vs ampm
         If Frame12.Visible = True Then
             ' Theme index plus 3 for the 12-hour clock, for example C with 12h gives "5". With no
             ' clock option checked it stays "0".
             If Option12.Checked = True Then     'Theme 
                 If Option21.Checked = True Then     'ampm
-                    str42 = "3"
+                    strTheme = "3"
                 ElseIf Option22.Checked = True Then
-                    str42 = "0"
+                    strTheme = "0"
                 End If
             ElseIf Option13.Checked = True Then
                 If Option21.Checked = True Then
-                    str42 = "4"
+                    strTheme = "4"
                 ElseIf Option22.Checked = True Then
-                    str42 = "1"
+                    strTheme = "1"
                 End If
             ElseIf Option14.Checked = True Then
                 If Option21.Checked = True Then
-                    str42 = "5"
+                    strTheme = "5"
                 ElseIf Option22.Checked = True Then
-                    str42 = "2"
+                    strTheme = "2"
                 End If
             Else
-                str42 = "0"
+                strTheme = "0"
             End If
         Else
-            str42 = "0"
+            strTheme = "0"
         End If
 
 
         '------------------------------------------------------------------
-        Dim str43 As String
-        Dim str45, strhour, strmin As String
-        str43 = "00"
-        ' If no hour is selected, str43 stays "00" and the time field keeps its length.
+        Dim strStartHour As String
+        Dim strStartMin, strhour, strmin As String
+        strStartHour = "00"
+        ' If no hour is selected, strStartHour stays "00" and the time field keeps its length.
         For i As Integer = 0 To 24 - 1
             If i < 10 Then
                 strhour = "0" & CStr(i)
             Else
                 strhour = CStr(i)
             End If
-            If Combo1.Text = (strhour) Then str43 = strhour
+            If Combo1.Text = (strhour) Then strStartHour = strhour
         Next
 
 
-        str45 = "0"
+        strStartMin = "0"
         ' Loops over all 60 minutes, but Combo2 only offers multiples of five.
         For i As Integer = 0 To 60 - 1
             If i < 10 Then
@@ -882,29 +855,30 @@ Public Class Form17
             Else
                 strmin = CStr(i)
             End If
-            If Combo2.Text = (strmin) Then str45 = strmin
+            If Combo2.Text = (strmin) Then strStartMin = strmin
         Next
 
 
         ' Positions with no control on this form are always written as "0", replacing what the
-        ' file held. With the settings above they form str25 in file order for positions 18 to 32:
-        ' mode, VOS level, mic, 0, REC indicator, 0, 0, VOS on/off, five zeros, schedule, theme.
-        str15 = "0"
-        str16 = "0"
+        ' file held. With the settings above they form strSettings in file order for positions 18
+        ' to 32: mode, VOS level, mic, 0, REC indicator, 0, 0, VOS on/off, five zeros, schedule,
+        ' theme.
+        strNotSet1 = "0"
+        strNotSet2 = "0"
 
-        str17 = "0"
-        str18 = "0"
-        str19 = "0"
-        str20 = "0"
-        str21 = "0"
-        str22 = "0"
+        strNotSet3 = "0"
+        strNotSet4 = "0"
+        strNotSet5 = "0"
+        strNotSet6 = "0"
+        strNotSet7 = "0"
+        strNotSet8 = "0"
 
         '-------------------date.data---------------------------------------------
 
-        str25 = str1 + str2 + str4 + str15 + str13 + str16 + str17 + str10 + str18 + str19 + str20 + str21 + str22 + str14 + str42
-        Dim str_all_data As String
+        strSettings = strMode + strVosLevel + strMicSense + strNotSet1 + strRecIndicator + strNotSet2 + strNotSet3 + strVos + strNotSet4 + strNotSet5 + strNotSet6 + strNotSet7 + strNotSet8 + strSchedule + strTheme
+        Dim strStartTime As String
         ' Ten characters for positions 41 to 50, for example 07:30 gives "0730000000".
-        str_all_data = str43 + str45 + "000000"
+        strStartTime = strStartHour + strStartMin + "000000"
         '-------------------------------------------------------------------------
 
         PATH = "\date_time.cfg"
@@ -914,7 +888,7 @@ Public Class Form17
         FileOpen(1, PATH, OpenMode.Output)
         ' Local time as "yyyy MM dd HH mm ss", then "E", the 15 setting characters, " T" and the
         ' time field. Print adds no line end.
-        Print(bakfile, Format(Now(), "yyyy MM dd HH mm ss") & "E" & str25 & " T" & str_all_data)
+        Print(bakfile, Format(Now(), "yyyy MM dd HH mm ss") & "E" & strSettings & " T" & strStartTime)
         FileClose(1)
 
         '-----------------------------------------------------------------
@@ -928,7 +902,7 @@ Public Class Form17
 
                     FileOpen(1, strESbakName, OpenMode.Output)
                     ' 17 + 15 + 8 + 10 = 50 characters, the layout Form17_Load reads.
-                    Print(bakfile, serialno & str25 & str27 & str_all_data)
+                    Print(bakfile, serialno & strSettings & strVersion & strStartTime)
                     FileClose(1)
 
                     SetAttr(strESbakName, vbHidden)
@@ -940,7 +914,7 @@ Public Class Form17
                     SetAttr(strESbakName, vbNormal)
 
                     FileOpen(1, strESbakName, OpenMode.Output)
-                    Print(bakfile, serialno & str25 & str27 & str_all_data)
+                    Print(bakfile, serialno & strSettings & strVersion & strStartTime)
                     FileClose(1)
 
                     SetAttr(strESbakName, vbHidden)
@@ -958,7 +932,7 @@ Public Class Form17
                 SetAttr(strESbakName, vbNormal)
 
                 FileOpen(1, strESbakName, OpenMode.Output)
-                Print(bakfile, serialno & str25 & str27 & str_all_data)
+                Print(bakfile, serialno & strSettings & strVersion & strStartTime)
                 FileClose(1)
 
                 SetAttr(strESbakName, vbHidden)
@@ -968,7 +942,7 @@ Public Class Form17
                 If Dir(strbakName, vbHidden) = "" Then
 
                     FileOpen(1, strbakName, OpenMode.Output)
-                    Print(bakfile, serialno & str25 & str27 & str_all_data)
+                    Print(bakfile, serialno & strSettings & strVersion & strStartTime)
                     FileClose(1)
 
                     SetAttr(strbakName, vbHidden)
@@ -978,7 +952,7 @@ Public Class Form17
                     SetAttr(strbakName, vbNormal)
 
                     FileOpen(1, strbakName, OpenMode.Output)
-                    Print(bakfile, serialno & str25 & str27 & str_all_data)
+                    Print(bakfile, serialno & strSettings & strVersion & strStartTime)
                     FileClose(1)
 
                     SetAttr(strbakName, vbHidden)
@@ -995,7 +969,7 @@ Public Class Form17
                 SetAttr(strbakName, vbNormal)
 
                 FileOpen(1, strbakName, OpenMode.Output)
-                Print(bakfile, serialno & str25 & str27 & str_all_data)
+                Print(bakfile, serialno & strSettings & strVersion & strStartTime)
                 FileClose(1)
 
                 SetAttr(strbakName, vbHidden)
