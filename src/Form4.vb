@@ -91,17 +91,17 @@ Public Class Form4
         ' Only the first line of the settings file is read.
         FileOpen(1, system_set_file_on, OpenMode.Input)
         Dim strLineA, Mode_on, LCD_on, repeat_on, EQ_on As String
-        Dim date_time_on As String
-        Dim red_bluetooth_on, VOS_level_on, Mic_level_on, lowcut_state, VOS_onoff As String
-        Dim LCD_time_on, repeat_time_on, EQ_mode_on, REC_on, REC_Folder_on As String
-        Dim RB_mode_on, Not_set_on, Not_set2_on, Not_set3_on, Not_set4_on, Not_set5_on As String
-        Dim EQ_set_on, VOS_set_on, REC_Folder_set_on, bluetooth_set_on, Not_set6_on, Not_set7_on, REC_LED_set_on, Not_set8_on As String
+        Dim version_text As String
+        Dim VOS_level_on, Mic_level_on, lowcut_state, VOS_onoff As String
+        Dim Mode_set_on, VOS_level_set_on, Mic_level_set_on, repeat_set_on, REC_Folder_on As String
+        Dim lowcut_set_on, REC_LED_on, LCD_set_on As String
+        Dim EQ_set_on, VOS_set_on, REC_Folder_set_on, REC_LED_set_on As String
         strLineA = LineInput(1)
 
         ' Mid counts from 1. Positions 3 to 16 say which options the device offers, and positions
         ' 18 to 31 hold the current values. Positions 33 to 47 are only shown in TextBox1, and
         ' Button1 never reads TextBox1.
-        date_time_on = Mid(strLineA, 33, 15)
+        version_text = Mid(strLineA, 33, 15)
         Mode_on = Mid(strLineA, 3, 1)
         VOS_level_on = Mid(strLineA, 4, 1)
         Mic_level_on = Mid(strLineA, 5, 1)
@@ -111,33 +111,25 @@ Public Class Form4
         EQ_on = Mid(strLineA, 9, 1)
         VOS_onoff = Mid(strLineA, 10, 1)
         REC_Folder_on = Mid(strLineA, 11, 1)
-        red_bluetooth_on = Mid(strLineA, 12, 1)
-        Not_set_on = Mid(strLineA, 13, 1)
-        Not_set2_on = Mid(strLineA, 14, 1)
-        Not_set3_on = Mid(strLineA, 15, 1)
-        Not_set4_on = Mid(strLineA, 16, 1)
+        REC_LED_on = Mid(strLineA, 15, 1)
 
         ' Values from position 18 on map to groups as follows: 18 Option1 to Option5, 19 Option7
         ' to Option11, 20 Option12 to Option14, 21 Option15/16, 22 Option17 to Option21, 23
         ' Option22 to Option25, 24 Option26 to Option33, 25 Option34/35, 26 Option36 to Option39,
         ' and 30 Option41/42.
-        LCD_time_on = Mid(strLineA, 18, 1)
-        repeat_time_on = Mid(strLineA, 19, 1)
-        EQ_mode_on = Mid(strLineA, 20, 1)
-        RB_mode_on = Mid(strLineA, 21, 1)
-        Not_set5_on = Mid(strLineA, 22, 1)
-        REC_on = Mid(strLineA, 23, 1)
+        Mode_set_on = Mid(strLineA, 18, 1)
+        VOS_level_set_on = Mid(strLineA, 19, 1)
+        Mic_level_set_on = Mid(strLineA, 20, 1)
+        lowcut_set_on = Mid(strLineA, 21, 1)
+        LCD_set_on = Mid(strLineA, 22, 1)
+        repeat_set_on = Mid(strLineA, 23, 1)
         EQ_set_on = Mid(strLineA, 24, 1)
         VOS_set_on = Mid(strLineA, 25, 1)
         REC_Folder_set_on = Mid(strLineA, 26, 1)
-        bluetooth_set_on = Mid(strLineA, 27, 1)
-        Not_set6_on = Mid(strLineA, 28, 1)
-        Not_set7_on = Mid(strLineA, 29, 1)
         REC_LED_set_on = Mid(strLineA, 30, 1)
-        Not_set8_on = Mid(strLineA, 31, 1)
 
         FileClose(1)
-        TextBox1.Text = date_time_on
+        TextBox1.Text = version_text
 
         '//////Mode Set//////////
         Select Case Mode_on
@@ -284,7 +276,7 @@ Public Class Form4
         End Select
         '///////////////////////REC LED
 
-        Select Case Not_set3_on
+        Select Case REC_LED_on
             ' The REC LED group is disabled rather than hidden, and Frame1 is widened to 280 so it
             ' spans the LED column (16 + 280 = 296, the right edge of Frame11). Frame11 stays
             ' Visible, so Button1 still writes whichever LED option is checked.
@@ -300,7 +292,7 @@ Public Class Form4
         End Select
 
         '//////// Mode Check
-        Select Case LCD_time_on
+        Select Case Mode_set_on
             Case 0
                 ' Values are checked after the enable pass above, so a stored value can preselect
                 ' a disabled option, and Button1 writes it back unchanged.
@@ -331,7 +323,7 @@ Public Class Form4
         '/////////VOS Level
 
 
-        Select Case repeat_time_on
+        Select Case VOS_level_set_on
             Case 0
                 Option7.Checked = True
             Case 1
@@ -347,7 +339,7 @@ Public Class Form4
                 End
         End Select
         '//////////////Mic Level
-        Select Case EQ_mode_on
+        Select Case Mic_level_set_on
 
             Case 0
                 Option12.Checked = True
@@ -361,7 +353,7 @@ Public Class Form4
         End Select
 
         '/////////////////Low Cut
-        Select Case RB_mode_on
+        Select Case lowcut_set_on
             Case 0
                 Option15.Checked = True
             Case 1
@@ -372,7 +364,7 @@ Public Class Form4
         End Select
 
         '/////////////////LCD
-        Select Case Not_set5_on
+        Select Case LCD_set_on
             Case 0
                 Option17.Checked = True
             Case 1
@@ -388,7 +380,7 @@ Public Class Form4
                 End
         End Select
         '//////////////////Repeat
-        Select Case REC_on
+        Select Case repeat_set_on
             Case 0
                 Option22.Checked = True
             Case 1
@@ -492,37 +484,37 @@ Public Class Form4
         FileOpen(1, system_set_file_on, OpenMode.Input)
         Dim strWriteB As String
         Dim intB As Integer
-        Dim strLineA, VOS_on, LCD_on, repeat_on, EQ_on As String
-        Dim red_lineA, red_bluetooth_on, VOS_level_on, Mic_level_on, lowcut_state, VOS_onoff As String
-        Dim REC_Folder_on, strline_bak, date_let_on As String
-        Dim Not_set_on, Not_set2_on, Not_set3_on, Not_set4_on As String
+        Dim strLineA, Mode_on, LCD_on, repeat_on, EQ_on As String
+        Dim line_head, red_bluetooth_on, VOS_level_on, Mic_level_on, lowcut_state, VOS_onoff As String
+        Dim REC_Folder_on, strline_bak, line_tail As String
+        Dim Not_set_on, Not_set2_on, REC_LED_on, Not_set4_on As String
 
         strLineA = LineInput(1)
         ' These first 17 characters, including the capability flags, are carried over unchanged.
-        red_lineA = Mid(strLineA, 1, 17)
+        line_head = Mid(strLineA, 1, 17)
         ' These 16 characters from position 32 are carried over unchanged to the end of the
         ' rewritten line.
-        date_let_on = Mid(strLineA, 32, 16)
+        line_tail = Mid(strLineA, 32, 16)
 
         FileClose(1)
 
         ' A hidden group writes "0", and a visible group with nothing checked writes "9".
         If Frame1.Visible = True Then
             If Option1.Checked = True Then
-                VOS_on = "0"
+                Mode_on = "0"
             ElseIf Option2.Checked = True Then
-                VOS_on = "1"
+                Mode_on = "1"
             ElseIf Option3.Checked = True Then
-                VOS_on = "2"
+                Mode_on = "2"
             ElseIf Option4.Checked = True Then
-                VOS_on = "3"
+                Mode_on = "3"
             ElseIf Option5.Checked = True Then
-                VOS_on = "4"
+                Mode_on = "4"
             Else
-                VOS_on = "9"
+                Mode_on = "9"
             End If
         Else
-            VOS_on = "0"
+            Mode_on = "0"
         End If
         '//////////////////////////////////////////
 
@@ -671,15 +663,15 @@ Public Class Form4
 
         If Frame11.Visible = True Then
             If Option41.Checked = True Then
-                Not_set3_on = "0"
+                REC_LED_on = "0"
             ElseIf Option42.Checked = True Then
-                Not_set3_on = "1"
+                REC_LED_on = "1"
 
             Else
-                Not_set3_on = "9"
+                REC_LED_on = "9"
             End If
         Else
-            Not_set3_on = "0"
+            REC_LED_on = "0"
 
         End If
         ' Positions 27, 28, 29 and 31 are always written as "0", whatever the file held before.
@@ -692,7 +684,7 @@ Public Class Form4
         ' order Form4_Load reads them. The order is mode, VOS level, mic, low cut, LCD, repeat,
         ' EQ, VOS on/off, folder, three zeros for positions 27 to 29, REC LED, then a zero for
         ' position 31. Adding or dropping a character shifts every later field.
-        strline_bak = VOS_on & VOS_level_on & Mic_level_on & lowcut_state & LCD_on & repeat_on & EQ_on & VOS_onoff & REC_Folder_on & red_bluetooth_on & Not_set_on & Not_set2_on & Not_set3_on & Not_set4_on
+        strline_bak = Mode_on & VOS_level_on & Mic_level_on & lowcut_state & LCD_on & repeat_on & EQ_on & VOS_onoff & REC_Folder_on & red_bluetooth_on & Not_set_on & Not_set2_on & REC_LED_on & Not_set4_on
 
         strWriteB = "\date_time.cfg"
         ' FreeFile runs while no file is open, so intB is 1, the same number every FileOpen below
@@ -722,7 +714,7 @@ Public Class Form4
                     ' values, then the 16 characters from position 32. That is 17 + 14 + 16 = 47
                     ' characters, and the capability flags in positions 3 to 16 are kept as they
                     ' were.
-                    Print(intB, red_lineA & strline_bak & date_let_on)
+                    Print(intB, line_head & strline_bak & line_tail)
                     FileClose(1)
                     SetAttr(strWrite, FileAttribute.Hidden)
                 Else
@@ -730,7 +722,7 @@ Public Class Form4
                     ' set again after closing.
                     SetAttr(strWrite, FileAttribute.Normal)
                     FileOpen(1, strWrite, OpenMode.Output)
-                    Print(intB, red_lineA & strline_bak & date_let_on)
+                    Print(intB, line_head & strline_bak & line_tail)
                     FileClose(1)
                     SetAttr(strWrite, FileAttribute.Hidden)
                 End If
@@ -745,7 +737,7 @@ Public Class Form4
             Case strWrite
                 SetAttr(strWrite, FileAttribute.Normal)
                 FileOpen(1, strWrite, OpenMode.Output)
-                Print(intB, red_lineA & strline_bak & date_let_on)
+                Print(intB, line_head & strline_bak & line_tail)
                 FileClose(1)
                 SetAttr(strWrite, FileAttribute.Hidden)
 
@@ -754,13 +746,13 @@ Public Class Form4
                 strRead_check = Dir(sys_strWrite, FileAttribute.Hidden)
                 If strRead_check = "" Then
                     FileOpen(1, sys_strWrite, OpenMode.Output)
-                    Print(intB, red_lineA & strline_bak & date_let_on)
+                    Print(intB, line_head & strline_bak & line_tail)
                     FileClose(1)
                     SetAttr(sys_strWrite, FileAttribute.Hidden)
                 Else
                     SetAttr(sys_strWrite, FileAttribute.Normal)
                     FileOpen(1, sys_strWrite, OpenMode.Output)
-                    Print(intB, red_lineA & strline_bak & date_let_on)
+                    Print(intB, line_head & strline_bak & line_tail)
                     FileClose(1)
                     SetAttr(sys_strWrite, FileAttribute.Hidden)
                 End If
@@ -773,7 +765,7 @@ Public Class Form4
             Case sys_strWrite
                 SetAttr(sys_strWrite, FileAttribute.Normal)
                 FileOpen(1, sys_strWrite, OpenMode.Output)
-                Print(intB, red_lineA & strline_bak & date_let_on)
+                Print(intB, line_head & strline_bak & line_tail)
                 FileClose(1)
                 SetAttr(sys_strWrite, FileAttribute.Hidden)
             Case Else
