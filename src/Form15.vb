@@ -506,9 +506,9 @@ Public Class Form15
                 ' With both bottom combo rows hidden, the frame and button move up by 57 px (424
                 ' to 367, 539 to 482). This closes the gap, and 367 is the top of the hidden row's
                 ' labels.
-                Frame10.Top = "367"
-                Button1.Top = "482"
-                Me.Height = "594"
+                Frame10.Top = 367
+                Button1.Top = 482
+                Me.Height = 594
 
             End If
         End If

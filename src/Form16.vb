@@ -484,9 +484,9 @@ Public Class Form16
         ' then move up 57 px (424 to 367, 539 to 482) and the window shrinks to match.
         If use_mic_num = 0 Then
             If use_led = 0 Then
-                Frame10.Top = "367"
-                Button1.Top = "482"
-                Height = "594"
+                Frame10.Top = 367
+                Button1.Top = 482
+                Height = 594
             Else
             End If
         Else
