@@ -55,41 +55,24 @@ Public Class Form3
         FileOpen(1, RetFileName, OpenMode.Input)
         Dim strLine, strVersion As String
         strLine = LineInput(1)
-        Dim setting1, setting2, setting3, setting4, setting5, setting6, setting7, setting8, setting9, setting10, setting11, setting12, setting13, setting14, setting16 As String
-        Dim setting17, setting18, setting19, setting20, setting21, setting22, setting23, setting24, setting25, setting26 As String
-        Dim setting27, setting28, setting29 As String
+        Dim useMode, useVosLevel, useMic, useLowCut, useVos, useRecLed As String
+        Dim curMode, curVosLevel, curMic, curLowCut, curVos, curRecLed As String
 
         ' Mid is 1-based. Characters 3 to 16 say which options the device supports. Characters 18
         ' to 31 hold the current values. Characters 33 to 47 are shown as the version.
         strVersion = Mid(strLine, 33, 15)
-        setting1 = Mid(strLine, 3, 1)
-        setting2 = Mid(strLine, 4, 1)
-        setting3 = Mid(strLine, 5, 1)
-        setting4 = Mid(strLine, 6, 1)
-        setting5 = Mid(strLine, 7, 1)
-        setting6 = Mid(strLine, 8, 1)
-        setting7 = Mid(strLine, 9, 1)
-        setting8 = Mid(strLine, 10, 1)
-        setting9 = Mid(strLine, 11, 1)
-        setting10 = Mid(strLine, 12, 1)
-        setting11 = Mid(strLine, 13, 1)
-        setting12 = Mid(strLine, 14, 1)
-        setting13 = Mid(strLine, 15, 1)
-        setting14 = Mid(strLine, 16, 1)
-        setting16 = Mid(strLine, 18, 1)
-        setting17 = Mid(strLine, 19, 1)
-        setting18 = Mid(strLine, 20, 1)
-        setting19 = Mid(strLine, 21, 1)
-        setting20 = Mid(strLine, 22, 1)
-        setting21 = Mid(strLine, 23, 1)
-        setting22 = Mid(strLine, 24, 1)
-        setting23 = Mid(strLine, 25, 1)
-        setting24 = Mid(strLine, 26, 1)
-        setting25 = Mid(strLine, 27, 1)
-        setting26 = Mid(strLine, 28, 1)
-        setting27 = Mid(strLine, 29, 1)
-        setting28 = Mid(strLine, 30, 1)
-        setting29 = Mid(strLine, 31, 1)
+        useMode = Mid(strLine, 3, 1)
+        useVosLevel = Mid(strLine, 4, 1)
+        useMic = Mid(strLine, 5, 1)
+        useLowCut = Mid(strLine, 6, 1)
+        useVos = Mid(strLine, 10, 1)
+        useRecLed = Mid(strLine, 15, 1)
+        curMode = Mid(strLine, 18, 1)
+        curVosLevel = Mid(strLine, 19, 1)
+        curMic = Mid(strLine, 20, 1)
+        curLowCut = Mid(strLine, 21, 1)
+        curVos = Mid(strLine, 25, 1)
+        curRecLed = Mid(strLine, 30, 1)
 
         FileClose(1)
 
@@ -98,7 +81,7 @@ Public Class Form3
         ' The capability digit for each group: 0 hides the frame, 1 allows every option, and other
         ' values disable the listed options. A value with no case ends the program after the
         ' message.
-        Select Case setting1
+        Select Case useMode
             Case 0
                 Frame1.Visible = False
             Case 1
@@ -131,7 +114,7 @@ Public Class Form3
                 End
         End Select
 
-        Select Case setting8
+        Select Case useVos
             Case 0
                 Frame8.Visible = False
             Case 1
@@ -140,7 +123,7 @@ Public Class Form3
                 End
         End Select
 
-        Select Case setting2
+        Select Case useVosLevel
             Case 0
                 Frame2.Visible = False
             Case 1
@@ -149,7 +132,7 @@ Public Class Form3
                 End
         End Select
 
-        Select Case setting3
+        Select Case useMic
             Case 0
                 Frame3.Visible = False
             Case 1
@@ -162,7 +145,7 @@ Public Class Form3
                 End
         End Select
 
-        Select Case setting4
+        Select Case useLowCut
             Case 0
                 Frame4.Visible = False
             Case 1
@@ -174,7 +157,7 @@ Public Class Form3
         ' With no REC LED, Frame1 is widened over Frame11's place. Its right edge moves from 16 +
         ' 175 = 191 to 16 + 280 = 296, the same as Frame11's 197 + 99 = 296. Frame11 is disabled,
         ' not hidden.
-        Select Case setting13
+        Select Case useRecLed
             Case 0
                 Option41.Enabled = False
                 Option42.Enabled = False
@@ -188,7 +171,7 @@ Public Class Form3
 
         ' From here on the current value of each group is read from characters 18 onward, and the
         ' matching option is checked.
-        Select Case setting16
+        Select Case curMode
             Case 0
                 Option1.Checked = True
             Case 1
@@ -204,7 +187,7 @@ Public Class Form3
                 End
         End Select
 
-        Select Case setting23
+        Select Case curVos
             Case 0
                 Option34.Checked = True
             Case 1
@@ -214,7 +197,7 @@ Public Class Form3
                 End
         End Select
 
-        Select Case setting17
+        Select Case curVosLevel
             Case 0
                 Option7.Checked = True
             Case 1
@@ -230,7 +213,7 @@ Public Class Form3
                 End
         End Select
 
-        Select Case setting18
+        Select Case curMic
             Case 0
                 Option12.Checked = True
             Case 1
@@ -241,7 +224,7 @@ Public Class Form3
                 MsgBox("Norleto_setting.ini File Error")
                 End
         End Select
-        Select Case setting19
+        Select Case curLowCut
             Case 0
                 Option15.Checked = True
             Case 1
@@ -251,7 +234,7 @@ Public Class Form3
                 End
         End Select
 
-        Select Case setting28
+        Select Case curRecLed
             Case 0
                 Option41.Checked = True
             Case 1
@@ -302,114 +285,114 @@ Public Class Form3
         strTail = Mid(strLine, 32, 16)
         FileClose(1)
 
-        Dim setting1, setting2, setting3, setting4, setting5, setting6, setting7, setting8, setting9, setting10, setting11, setting12, setting13, settings, setting16 As String
+        Dim curMode, curVosLevel, curMic, curLowCut, notSet1, notSet2, notSet3, curVos, notSet4, notSet5, notSet6, notSet7, notSet8, settings, curRecLed As String
         Dim bytHandle As Integer
         Dim strFileName As String
 
         ' A hidden frame writes "0". A visible frame with no option checked writes "9".
         If Frame1.Visible = True Then
             If Option1.Checked = True Then
-                setting1 = "0"
+                curMode = "0"
             ElseIf Option2.Checked = True Then
-                setting1 = "1"
+                curMode = "1"
             ElseIf Option3.Checked = True Then
-                setting1 = "2"
+                curMode = "2"
             ElseIf Option4.Checked = True Then
-                setting1 = "3"
+                curMode = "3"
             ElseIf Option5.Checked = True Then
-                setting1 = "4"
+                curMode = "4"
             Else
-                setting1 = "9"
+                curMode = "9"
             End If
         Else
-            setting1 = "0"
+            curMode = "0"
         End If
 
         If Frame8.Visible = True Then
             If Option34.Checked = True Then
-                setting8 = "0"
+                curVos = "0"
             ElseIf Option35.Checked = True Then
-                setting8 = "1"
+                curVos = "1"
             Else
-                setting8 = "9"
+                curVos = "9"
             End If
         Else
-            setting8 = "0"
+            curVos = "0"
         End If
 
         If Frame2.Visible = True Then
             If Option7.Checked = True Then
-                setting2 = "0"
+                curVosLevel = "0"
             ElseIf Option8.Checked = True Then
-                setting2 = "1"
+                curVosLevel = "1"
             ElseIf Option9.Checked = True Then
-                setting2 = "2"
+                curVosLevel = "2"
             ElseIf Option10.Checked = True Then
-                setting2 = "3"
+                curVosLevel = "3"
             ElseIf Option11.Checked = True Then
-                setting2 = "4"
+                curVosLevel = "4"
             Else
-                setting2 = "9"
+                curVosLevel = "9"
             End If
         Else
-            setting2 = "0"
+            curVosLevel = "0"
         End If
 
         If Frame3.Visible = True Then
             If Option12.Checked = True Then
-                setting3 = "0"
+                curMic = "0"
             ElseIf Option13.Checked = True Then
-                setting3 = "1"
+                curMic = "1"
             ElseIf Option14.Checked = True Then
-                setting3 = "2"
+                curMic = "2"
             Else
-                setting3 = "9"
+                curMic = "9"
             End If
         Else
-            setting3 = "0"
+            curMic = "0"
         End If
 
         If Frame4.Visible = True Then
             If Option15.Checked = True Then
-                setting4 = "0"
+                curLowCut = "0"
             ElseIf Option16.Checked = True Then
-                setting4 = "1"
+                curLowCut = "1"
             Else
-                setting4 = "9"
+                curLowCut = "9"
             End If
         Else
-            setting4 = "0"
+            curLowCut = "0"
         End If
 
         ' Load only disables Frame11, so this value still comes from the option set from character
         ' 30.
         If Frame11.Visible = True Then
             If Option41.Checked = True Then
-                setting16 = "0"
+                curRecLed = "0"
             ElseIf Option42.Checked = True Then
-                setting16 = "1"
+                curRecLed = "1"
             Else
-                setting16 = "9"
+                curRecLed = "9"
             End If
         Else
-            setting16 = "0"
+            curRecLed = "0"
         End If
 
         ' Positions the form does not edit are written as "0". Their previous values in the
         ' settings line are not kept.
-        setting5 = "0"
-        setting6 = "0"
-        setting7 = "0"
-        setting9 = "0"
-        setting10 = "0"
-        setting11 = "0"
-        setting12 = "0"
-        setting13 = "0"
+        notSet1 = "0"
+        notSet2 = "0"
+        notSet3 = "0"
+        notSet4 = "0"
+        notSet5 = "0"
+        notSet6 = "0"
+        notSet7 = "0"
+        notSet8 = "0"
 
         ' The 14 characters go to positions 18 to 31 of the settings line, where Load reads the
         ' current values back: mode at 18, VOS level 19, MIC 20, Low Cut 21, VOS On/Off 25, REC
         ' LED 30. Changing this order breaks the round trip.
-        settings = setting1 & setting2 & setting3 & setting4 & setting5 & setting6 & setting7 & setting8 & setting9 & setting10 & setting11 & setting12 & setting16 & setting13
+        settings = curMode & curVosLevel & curMic & curLowCut & notSet1 & notSet2 & notSet3 & curVos & notSet4 & notSet5 & notSet6 & notSet7 & curRecLed & notSet8
 
         strFileName = "\date_time.cfg"
         ' Print writes to bytHandle, but FileOpen and FileClose use number 1. The two match only
